@@ -1,0 +1,2 @@
+Partial Class DSS_Timer
+End Class

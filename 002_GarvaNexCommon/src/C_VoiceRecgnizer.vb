@@ -1,0 +1,85 @@
+Imports SpeechLib
+
+''' <summary>
+''' 音声認識用クラス
+''' </summary>
+''' <remarks></remarks>
+Public Class C_VoiceRecgnizer
+    ''' <summary>
+    ''' SPEECHライブラリの音声認識関連オブジェクト
+    '''     SpInProcRecoContext　インターフェースへのコールバック用ほか
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private objRecoContext As SpInProcRecoContext
+    ''' <summary>音声認識用　ルール定義操作用ISpeechRecoGrammar</summary>
+    ''' <remarks></remarks>
+    Private grammar As ISpeechRecoGrammar
+
+    ''' <summary>音声認識有効無効セットフラグ</summary>
+    ''' <remarks>PrivateのRecoEnabledに格納</remarks>
+    Private RecoEnabled As Boolean
+
+    ''' <summary>
+    ''' 外部検知用　音声認識イベント
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Public Event Recognition(ByVal sender As Object, ByVal e As C_SpeechEventArgs)
+
+    ''' <summary>
+    ''' 音声認識有効無効プロパティアクセスイベント
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns></returns>
+    ''' <remarks>RecoEnabledアクセス用プロパティ
+    ''' 　触ると、Grammar設定が行われる</remarks>
+    Public Property Enabled() As Boolean
+        Get
+
+            Return RecoEnabled
+
+        End Get
+        Set(ByVal value As Boolean)
+
+            RecoEnabled = value
+
+            If RecoEnabled Then
+                ' Only rule ID 0 is switched; grammar must be assigned before this setter runs.
+                grammar.CmdSetRuleIdState(0, SpeechRuleState.SGDSActive)
+
+            Else
+                grammar.CmdSetRuleIdState(0, SpeechRuleState.SGDSInactive)
+
+            End If
+
+
+        End Set
+    End Property
+
+    Public Sub RecoContext_Hypothesis(ByVal streamNumber As Integer, ByVal streamPosition As Object, ByVal Result As SpeechLib.ISpeechRecoResult)
+    End Sub
+
+    Public Sub RecoContext_FalseReco(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal Result As SpeechLib.ISpeechRecoResult)
+    End Sub
+
+    Public Sub RecoContext_Recognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal RecognitionType As SpeechRecognitionType, ByVal Result As SpeechLib.ISpeechRecoResult)
+        Dim i As Integer
+        ' One event slot per semantic property of the phrase; with zero properties the loop is
+        ' skipped but RuleName is still read.
+        Dim Count As Integer = Result.PhraseInfo.Properties.Count
+        Dim ex = New C_SpeechEventArgs(Count)
+
+        ' Reads the first child of the matched rule, so the rule needs at least one child.
+        ex.RuleName = Result.PhraseInfo.Rule.Children.Item(0).Name
+        For i = 0 To Count - 1
+            '形態要素のvalue.item(1)を取り出す -> PropertyのValue Propertyのvalue(列挙体)
+            ex.values(i) = CInt(Result.PhraseInfo.Properties.Item(i).Value)
+            ex.ItemName(i) = CStr(Result.PhraseInfo.Properties.Item(i).Name)
+            '開始から1語まで取り出す        'スペースの入れ方でも処理が変わる
+            ex.Words(i) = CStr(Result.PhraseInfo.GetText(i, 1, True))
+        Next i
+
+        RaiseEvent Recognition(Me, ex)
+    End Sub
+End Class
