@@ -298,9 +298,9 @@ Public Class DL_CopyProgress
                         Case DL_CopyTimer.NAMERULEVALUE.NAMENUM
                             mn.Name = pDLCopyTimer.TimerName + "_" + num.ToString("000")
                         Case DL_CopyTimer.NAMERULEVALUE.NAMERANDOM
-                            mn.Name = pDLCopyTimer.TimerName + "_" + C_RandomString.Create(8, C_RandomString.CHARSET.ALPHNUM)
+                            mn.Name = pDLCopyTimer.TimerName + "_" + C_RandomString.Create(8, C_RandomString.CHARSET.ALPHANUMERIC)
                         Case DL_CopyTimer.NAMERULEVALUE.RANDOM
-                            mn.Name = "新規タイマ" + C_RandomString.Create(8, C_RandomString.CHARSET.ALPHNUM)
+                            mn.Name = "新規タイマ" + C_RandomString.Create(8, C_RandomString.CHARSET.ALPHANUMERIC)
                     End Select
                 End If
 
