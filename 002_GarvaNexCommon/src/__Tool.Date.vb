@@ -38,7 +38,7 @@ Public Class C_Date
     ''' <remarks></remarks>
     Public Sub New()
 
-        ' Every lookup compares this four-name list against the runtime's era count before
+        ' Every lookup compares this five-name list against the runtime's era count before
         ' using it.
         Me._GengoList = New List(Of String)
 
@@ -46,6 +46,7 @@ Public Class C_Date
         Me._GengoList.Add("大正")
         Me._GengoList.Add("昭和")
         Me._GengoList.Add("平成")
+        Me._GengoList.Add("令和")
 
     End Sub
 
