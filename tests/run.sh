@@ -8,10 +8,11 @@ pkgs=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$pkgs/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe"
 out=$(mktemp -d)
 export MONO_IOMAP=all
-xvfb-run -a -s "-screen 0 1280x1024x24" env LD_PRELOAD="$PWD/run/libuser32.so" \
+xvfb-run -a -s "-screen 0 1280x1024x24" env LD_PRELOAD="$PWD/run/libuser32.so" LD_LIBRARY_PATH="$PWD/run" \
   mono "$runner" tests/TimerSuite.Tests/bin/Debug/TimerSuite.Tests.dll -parallel none -noshadow -xml "$out/results.xml" "$@"
 rc=$?
-passed=$(grep -o 'passed="[0-9]*"' "$out/results.xml" 2>/dev/null | grep -o '[0-9]*' | paste -sd+ | bc)
-failed=$(grep -o 'failed="[0-9]*"' "$out/results.xml" 2>/dev/null | grep -o '[0-9]*' | paste -sd+ | bc)
+count() { grep -o "<assembly [^>]*" "$out/results.xml" 2>/dev/null | grep -o " $1=\"[0-9]*\"" | grep -o '[0-9]*' | paste -sd+ | bc; }
+passed=$(count passed)
+failed=$(count failed)
 echo "${passed:-0} passed, ${failed:-0} failed"
 [ "$rc" -eq 0 ] && [ "${failed:-1}" -eq 0 ] && [ "${passed:-0}" -gt 0 ]
