@@ -69,6 +69,11 @@ Public Class F_Main
         SEC = 2     '秒
     End Enum
 
+    Enum Procstatus     'C_ProcessInfo.Status : ALIVE 起動中、CLOSE 閉じた
+        ALIVE
+        CLOSE
+    End Enum
+
     Public Delegate Sub SetTableUpdateDelegate(ByVal id As String, ByVal em As Boolean)
     Public Delegate Sub RefreshTableDelegate()
 
@@ -1401,6 +1406,14 @@ Public Class F_Main
         End Try
 
     End Sub   '次に起動するタイマーの表示位置自動設定ボタン動作
+
+    Private Sub ctrl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+
+        If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
+            _mousePoint = New System.Drawing.Point(e.X, e.Y)
+        End If
+
+    End Sub    'マスターフォームの移動開始位置
 
     Private Sub ctrl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _
         grp2.MouseMove, grp1.MouseMove, pctTitle.MouseMove

@@ -118,4 +118,14 @@ Namespace My
             End Set
         End Property
     End Class
+
+    ' The My.Settings property that the forms call.
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As Global.TimerManager.My.MySettings
+            Get
+                Return Global.TimerManager.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
