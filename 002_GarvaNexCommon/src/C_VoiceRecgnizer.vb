@@ -28,6 +28,26 @@ Public Class C_VoiceRecgnizer
     Public Event Recognition(ByVal sender As Object, ByVal e As C_SpeechEventArgs)
 
     ''' <summary>
+    ''' Creates the recognition context, whose audio input is the default microphone, and the
+    ''' grammar loaded from GrammerFileName; the context's events go to the handlers below. The
+    ''' rules stay inactive until Enabled is set.
+    ''' </summary>
+    Public Sub New(ByVal GrammerFileName As String)
+        Const AudioInCategory As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Speech\AudioInput"
+        objRecoContext = New SpInProcRecoContext()
+        Dim obc As New SpObjectTokenCategoryClass
+        obc.SetId(AudioInCategory, False)
+        Dim mic As New SpObjectTokenClass
+        mic.SetId(obc.Default, AudioInCategory, False)
+        objRecoContext.Recognizer.AudioInput = mic
+        AddHandler objRecoContext.Hypothesis, AddressOf RecoContext_Hypothesis
+        AddHandler objRecoContext.FalseRecognition, AddressOf RecoContext_FalseReco
+        AddHandler objRecoContext.Recognition, AddressOf RecoContext_Recognition
+        grammar = objRecoContext.CreateGrammar(0)
+        grammar.CmdLoadFromFile(GrammerFileName, SpeechLoadOption.SLODynamic)
+    End Sub
+
+    ''' <summary>
     ''' 音声認識有効無効プロパティアクセスイベント
     ''' </summary>
     ''' <value></value>
