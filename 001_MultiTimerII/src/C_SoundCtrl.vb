@@ -42,7 +42,7 @@ Public Class C_SoundCtrl
                 Dim tmpMessage As String = File.ReadAllText(_AudioPath, Encoding.Default)
 
                 'オプションに応じて再生
-                If _PlayStyle = C_AudioTool.PLAY_STYLE.PLAY_STYLE_LOOP Then
+                If _PlayStyle = C_AudioTool.PLAY_STYLE.BGMLOOP Then
                     _VoiceUtil.IsLoop = True
                 Else
                     _VoiceUtil.IsLoop = False

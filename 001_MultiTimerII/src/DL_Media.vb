@@ -12,7 +12,7 @@ Public Class DL_Media
     ''' </summary>
     Private _id As String
     ''' <summary>
-    ''' Must be set before the form is shown, because Load and OK_Button_Click use it in the WHERE
+    ''' Must be set before the form is shown, because Load and SaveAlarmData use it in the WHERE
     ''' clause and as the inserted ID.
     ''' </summary>
     Public Property Id() As String
@@ -23,6 +23,27 @@ Public Class DL_Media
             Return _id
         End Get
     End Property
+
+    ''' <summary>
+    ''' True for a dialog made by New(id): it holds the alarm for the caller's SaveAlarmData, and
+    ''' OK keeps the settings in the dialog instead of saving them.
+    ''' </summary>
+    Private _isHolder As Boolean
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Loads the alarm of timer id at once (none for ""), so it is there whether or not the
+    ''' dialog is shown; the manager's add and copy dialogs save it later with SaveAlarmData.
+    ''' </summary>
+    Public Sub New(ByVal id As String)
+        Me.New()
+        _id = id
+        _isHolder = True
+        DL_Media_Load(Me, EventArgs.Empty)
+    End Sub
 
     ''' <summary>
     ''' DBアクセッサ
@@ -165,10 +186,21 @@ Public Class DL_Media
         ' Set before the save, so the caller receives OK whether or not the UPDATE or INSERT below
         ' succeeds.
         Me.DialogResult = Windows.Forms.DialogResult.OK
+        If Not _isHolder Then SaveAlarmData()
+        ' The dialog closes even after a save error has been shown.
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' アラーム設定保存: the dialog's settings into the Media row of Id.
+    ''' </summary>
+    Public Sub SaveAlarmData()
         Try
             Dim sql As New System.Text.StringBuilder
-            'データセットが無い場合はINSERT
-            If Not _ds Is Nothing AndAlso _ds.Tables(0).Rows.Count > 0 Then
+            'Idの行が無い場合はINSERT
+            Dim ds As DataSet = _dbc.SelectData("SELECT ID FROM Media WHERE ID='" & SqlEscape(_id) & "'", _
+                                                TcDbClassLite.FILETYPE.DB, TcDbClassLite.TRN_TYPE.No_Trn)
+            If Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
                 sql.AppendLine("UPDATE Media SET mediapath='" & SqlEscape(txtPath.Text) & "'")
                 If cbxAutoRepeat.Checked = True Then
                     sql.AppendLine(", isautorepeat='True'")
@@ -218,8 +250,6 @@ Public Class DL_Media
             MessageBox.Show("システムエラー" & vbCrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Exit Try
         End Try
-        ' The dialog closes even after a save error has been shown.
-        Me.Close()
     End Sub
 
     ''' <summary>
@@ -250,6 +280,8 @@ Public Class DL_Media
     ''' ロード処理
     ''' </summary>
     Private Sub DL_Media_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Loaded once: a dialog made by New(id), or shown again, keeps its settings.
+        If _soundCtrl IsNot Nothing Then Exit Sub
         Try
             MyBase.SetTopLevel(True)
 
@@ -406,9 +438,9 @@ Public Class DL_Media
             If cbxAutoRepeat.Checked = True Then
                 ' The repeat mode is read at each press, so toggling the checkbox during play
                 ' takes effect only on the next test.
-                _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.RPT
+                _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.BGMLOOP
             Else
-                _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.NONE
+                _soundCtrl.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE
             End If
             _soundCtrl.AudioPath = txtPath.Text
             _soundCtrl.PlayAudio(_pName)
@@ -477,7 +509,7 @@ Public Class DL_Media
             If ofdMedia.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 ' The path must fit in 255 bytes of Shift_JIS, where a double-byte character
                 ' counts twice; a path of 130 full-width characters is 260 bytes and is rejected.
-                If C_ByteLength.CheckByteLength(ofdMedia.FileName, 255, C_ByteLength.CHAR_CODE.Shift_JIS) = True Then
+                If C_ByteLength.CheckByteLength(ofdMedia.FileName, 255, C_ByteLength.CHAR_CODE.SJIS) = True Then
                     txtPath.Text = ofdMedia.FileName
                 Else
                     MessageBox.Show("ファイルへのパスが長すぎます" & vbCrLf & _

@@ -34,6 +34,9 @@ Public Class F_Main
     Public Sub New()
         InitializeComponent()
         AddHandler grpUnit.MouseDown, AddressOf ctrl_MouseDown
+        ' Mono lays the edit box of a NumericUpDown under its spin buttons, where right-aligned
+        ' digits are hidden.
+        nudTimer.TextAlign = HorizontalAlignment.Left
     End Sub
 
 #Region "クラス内状態保持(有排他での保持)"
@@ -328,6 +331,8 @@ Public Class F_Main
                     Try
                         Me.ImportData(ds)
                         '表示・デシリアライズ
+                        ' Mono centres a CenterScreen form after Load, so the saved place needs Manual.
+                        Me.StartPosition = FormStartPosition.Manual
                         Me.Location = New Point(_Row.xlocation, _Row.ylocation)
                         _id = _Row.ID
                         Me.Text = _Row.Name
@@ -692,6 +697,13 @@ Public Class F_Main
             'Loadの時には何もしない(初期値設定時にLostFocusが呼ばれることがあるため)
         End If
 
+    End Sub
+
+    Private Sub ctrl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
+            'マウスが押されたときの位置を記憶する
+            _mousePoint = New Point(e.X, e.Y)
+        End If
     End Sub
 
     ''' <summary>
@@ -1238,9 +1250,9 @@ Public Class F_Main
             ' found at load stays silent.
             If Me.btnStartStop.Text <> "時間超過" AndAlso _IsAlarmUse Then
                 If _IsAutoRepeat Then
-                    _SoundCtrl.PlayStyle() = C_AudioTool.PLAY_STYLE.Repeat
+                    _SoundCtrl.PlayStyle() = C_AudioTool.PLAY_STYLE.BGMLOOP
                 Else
-                    _SoundCtrl.PlayStyle() = C_AudioTool.PLAY_STYLE.Single
+                    _SoundCtrl.PlayStyle() = C_AudioTool.PLAY_STYLE.BGMatONCE
                 End If
                 Try
                     _SoundCtrl.AudioPath() = _SoundFile

@@ -1,5 +1,6 @@
 Imports System.Data.SqlTypes
 Imports GarvaNex.Common.SQLServerUtil
+Imports GarvaNex.Common
 
 Module M_Common
 
@@ -41,5 +42,19 @@ Module M_Common
         Return False
     End Function
 
+    ''' <summary>
+    ''' 起動中タイマ数取得
+    ''' </summary>
+    ''' <param name="table">Main の行(ID, IsUse, Name, ...)</param>
+    ''' <param name="isActiveOnly">True：カウント中(IsUse)のタイマのみ数える</param>
+    ''' <returns>ウィンドウ(タイトル＝タイマ名)が開いているタイマの数。250個の起動上限と比べる</returns>
+    Function GetActiveTimerProcessNum(ByVal table As DataTable, ByVal isActiveOnly As Boolean) As Integer
+        Dim cnt As Integer = 0
+        For Each row As DataRow In table.Rows
+            If row.RowState = DataRowState.Deleted OrElse (isActiveOnly AndAlso Not C_ValueConverter.Null2Bool(row("IsUse"))) Then Continue For
+            If C_ProcMessage.FindWindow(vbNullString, C_StringConverter.Null2Space(row("Name"))) <> 0 Then cnt += 1
+        Next
+        Return cnt
+    End Function
 
 End Module

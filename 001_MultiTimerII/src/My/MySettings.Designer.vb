@@ -81,4 +81,14 @@ Namespace My
             End Get
         End Property
     End Class
+
+    ''' <summary>My.Settings: the settings of this program.</summary>
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As MySettings
+            Get
+                Return MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
