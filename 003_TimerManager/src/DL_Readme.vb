@@ -80,6 +80,11 @@ Public Class DL_Readme
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub DL_Readme_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        '前回保存した「次回起動時にも表示する」を表示する
+        cbxIsNextRead.Checked = My.Settings.IsShowReadme
+        ' Mono closes a dialog as soon as a button's DialogResult is set, before its Click handler
+        ' runs; the Cancel handler sets the result itself after ticking the box.
+        Cancel_Button.DialogResult = Windows.Forms.DialogResult.None
         ' OpenReason must be set before the form is shown. LOAD is the enum's zero value, so it is
         ' the default when nothing is set.
         If _pOpenReason = OPEN_REASON.LOAD Then

@@ -1480,7 +1480,9 @@ Public Class F_Main
                 rdoActive.Checked = True
                 btnAllStart.PerformClick()
 
+                rdoAllStart.Checked = Not isStart
                 rdoActive.Checked = isStart
+                rdoNonActive.Checked = Not isDel
                 rdoAllDelete.Checked = isDel
                 _IsSuspendRefresh = False
 
@@ -1944,7 +1946,8 @@ Public Class F_Main
             Dim appPath As String = Application.ExecutablePath
 
             ' The shortcut in the user's Startup folder passes /STUP. WindowStyle 7 starts it
-            ' minimized. The COM shortcut object is released once saved.
+            ' minimized. The COM shortcut object is released once saved (a stand-in that is no COM
+            ' object has nothing to release).
             If cbxIsUseStartup.Checked Then
 
                 Dim wshobj As New IWshRuntimeLibrary.WshShell
@@ -1961,7 +1964,7 @@ Public Class F_Main
 
                 wsh.Save()
 
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(wsh)
+                If System.Runtime.InteropServices.Marshal.IsComObject(wsh) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(wsh)
             Else
 
                 If System.IO.File.Exists(lnkFilePath) Then
