@@ -315,6 +315,22 @@ Public Class MediaTests
         Dim g = Path.Combine(_dir, "grammar.xml")
         File.WriteAllText(g, Grammar, Encoding.UTF8)
         Dim nonPublic = BindingFlags.NonPublic Or BindingFlags.Instance
+        ' A thread of its own: a quit that an earlier test's form left on a pool thread would end the dialog at once.
+        Dim failure As Exception = Nothing
+        Dim ui As New Thread(Sub()
+                                 Try
+                                     SelectGrammar(g, nonPublic)
+                                 Catch ex As Exception
+                                     failure = ex
+                                 End Try
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        ui.Join()
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    Private Shared Sub SelectGrammar(ByVal g As String, ByVal nonPublic As BindingFlags)
         Using f As New F_VoiceGrammerBuilder()
             f.Show()
             Dim member = Function(name As String) GetType(F_VoiceGrammerBuilder).GetProperty(name, nonPublic).GetValue(f)
