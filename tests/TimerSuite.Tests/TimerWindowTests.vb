@@ -32,7 +32,7 @@ Public Class TimerWindowTests
 
     ' Runs what with a timer that closes every message box shown meanwhile (one would otherwise wait
     ' for a click for ever) and gives their texts.
-    Private Shared Function MessageBoxesOf(ByVal what As Action) As List(Of String)
+    Friend Shared Function MessageBoxesOf(ByVal what As Action) As List(Of String)
         Dim shown As New List(Of String)
         Using t As New Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()
