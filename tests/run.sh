@@ -8,7 +8,7 @@ pkgs=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$pkgs/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe"
 out=$(mktemp -d)
 export MONO_IOMAP=all
-xvfb-run -a -s "-screen 0 1280x1024x24" env LD_PRELOAD="$PWD/run/libuser32.so" LD_LIBRARY_PATH="$PWD/run" \
+mkdir -p "$out/home"; xvfb-run -a -s "-screen 0 1280x1024x24" env HOME="$out/home" XDG_DATA_HOME="$out/home/.local/share" XDG_CONFIG_HOME="$out/home/.config" LD_PRELOAD="$PWD/run/libuser32.so" LD_LIBRARY_PATH="$PWD/run" \
   mono "$runner" tests/TimerSuite.Tests/bin/Debug/TimerSuite.Tests.dll -parallel none -noshadow -xml "$out/results.xml" "$@"
 rc=$?
 count() { grep -o "<assembly [^>]*" "$out/results.xml" 2>/dev/null | grep -o " $1=\"[0-9]*\"" | grep -o '[0-9]*' | paste -sd+ | bc; }
