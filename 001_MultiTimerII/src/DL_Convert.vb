@@ -96,10 +96,16 @@ Public Class DL_Convert
 
     Public Sub New()
         InitializeComponent()
+        ' Mono lays the edit box of a NumericUpDown under its spin buttons, where right-aligned
+        ' digits are hidden.
+        For Each nud As NumericUpDown In {nudDay, nudH, nudM, nudS, nudTimerValue}
+            nud.TextAlign = HorizontalAlignment.Left
+        Next
     End Sub
 
     Private Sub DL_Convert_Load(sender As Object, e As EventArgs) Handles Me.Load
         _IsLoading = True
+        _BaseTime = Now
         nudTimerValue.Maximum = 235929599       '秒単位の最大(65535時間59分59秒)
         nudDay.Maximum = 2730                   '日の最大(現在2730日)
         ' 65536 is allowed only in the hour unit; rdo_CheckedChanged lowers it to 65535 for the
@@ -145,7 +151,6 @@ Public Class DL_Convert
             nudDay.Value = nudH.Value \ 24       '2～2730日単位は４桁に収まるのでそのまま日に設定
         End If
         nudTimerValue.Value = pTotalTime
-        _BaseTime = Now
         lblNow.Text = _BaseTime.ToString("HH:mm:ss")
         _IsLoading = False
     End Sub
@@ -361,7 +366,8 @@ Public Class DL_Convert
 
     Private Sub dtpTimeoutDay_ValueChanged(sender As Object, e As EventArgs) Handles dtpTimeoutDay.ValueChanged
         Try
-            SetDaydiff()
+            ' Load sets MinDate, which moves the date and raises this event.
+            If _IsLoading = False Then SetDaydiff()
         Catch ex As Exception
             MessageBox.Show("日付の指定が異常です。" + vbCrLf + "本日～" + DateAdd(DateInterval.Day, 2730, _BaseTime).ToString("yyyy年MM月dd日") + "までの日付を指定してください。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try

@@ -301,7 +301,7 @@ Public Class DL_Media
                 lso = New ListSound()
                 ' The display name is the last path segment, e.g. "C:\Windows\Media\chimes.wav"
                 ' gives "chimes.wav".
-                s = f.Split("\"c)
+                s = f.Split(System.IO.Path.DirectorySeparatorChar)
                 lso.name = s(s.Length - 1)
                 lso.path = f
                 _sysList.Add(lso)

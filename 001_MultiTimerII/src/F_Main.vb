@@ -494,6 +494,7 @@ Public Class F_Main
         Try
             'アラームが鳴っていたら止める
             _SoundCtrl.StopAudio()
+            Me.btnStopSound.Visible = False
 
             Select Case TimerStatus
                 '停止中だったら開始
@@ -765,6 +766,7 @@ Public Class F_Main
     Private Sub btnStopSound_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStopSound.Click
         Try
             _SoundCtrl.StopAudio()
+            Me.btnStopSound.Visible = False
         Catch ex As Exception
 
         End Try
@@ -1255,6 +1257,9 @@ Public Class F_Main
                     _SoundCtrl.PlayStyle() = C_AudioTool.PLAY_STYLE.BGMatONCE
                 End If
                 Try
+                    '消音ボタンを表示
+                    Me.btnStopSound.Visible = True
+                    Me.btnStopSound.BringToFront()
                     _SoundCtrl.AudioPath() = _SoundFile
                     _SoundCtrl.PlayAudio(Me.txtName.Text)
                 Catch ex As Exception
@@ -1415,6 +1420,9 @@ Public Class F_Main
             ' ms, then state is saved whether or not the thread has ended.
             IsThreadClose = True
             _TimerThread.Join(1000)
+            ' Mono leaves the focus in nudTimer when its panel hides for counting; its LostFocus when
+            ' the window is destroyed would then write the box's value over the remainder saved here.
+            Me.btnStartStop.Focus()
             Call SaveTimer()
             _TimerThread = Nothing
         Catch ex As Exception

@@ -13,6 +13,11 @@ Public Class C_AudioTool
     Private _bgThread As Threading.Thread = Nothing ''' <summary>バックグラウンドスレッド用</summary>
     Private _File As String ''' <summary>バックグラウンド再生ファイル名</summary>
     Private _IsPlayStop As Boolean = False ''' <summary>バックグラウンド再生停止フラグ</summary>
+    ''' <summary>
+    ''' My.Computer.Audio of the creating context: play and stop must reach the same player, and
+    ''' My.Computer differs in a call made through Control.Invoke from another thread.
+    ''' </summary>
+    Private _Audio As Microsoft.VisualBasic.Devices.Audio = My.Computer.Audio
 
     Public Property PlayStyle() As PLAY_STYLE
         Get
@@ -35,11 +40,11 @@ Public Class C_AudioTool
                 '' 再生モードで再生方法を決定
                 Select Case _pPlayStyle
                     Case PLAY_STYLE.BGMatONCE
-                        My.Computer.Audio.Play(file, AudioPlayMode.Background)
+                        _Audio.Play(file, AudioPlayMode.Background)
                     Case PLAY_STYLE.BGMLOOP
-                        My.Computer.Audio.Play(file, AudioPlayMode.BackgroundLoop)
+                        _Audio.Play(file, AudioPlayMode.BackgroundLoop)
                     Case PLAY_STYLE.WAITING
-                        My.Computer.Audio.Play(file, AudioPlayMode.WaitToComplete)
+                        _Audio.Play(file, AudioPlayMode.WaitToComplete)
                 End Select
 
             Catch ex As Exception
@@ -104,9 +109,9 @@ Public Class C_AudioTool
             '' （２）ループの場合は、タイマー更新上切断
             '' （３）BGMの場合は、再生停止
 
-            My.Computer.Audio.Stop()
+            _Audio.Stop()
 
-            ' My.Computer.Audio.Stop only affects the first path; the worker loop reads this flag
+            ' _Audio.Stop only affects the first path; the worker loop reads this flag
             ' on its next one-second tick and stops the player.
             _IsPlayStop = True
         Catch ex As Exception

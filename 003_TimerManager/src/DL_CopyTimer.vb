@@ -273,7 +273,8 @@ Public Class DL_CopyTimer
             Me.NameRule = DL_CopyTimer.NAMERULEVALUE.RANDOM
         End If
 
-        Me.Close()
+        ' DialogResult has closed the dialog. Close would make Mono validate every box again
+        ' (nudTimer_Validating), resetting the keep-time modes' seconds unit from the radio buttons.
 
     End Sub
 

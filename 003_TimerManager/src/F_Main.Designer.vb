@@ -226,7 +226,7 @@ Partial Class F_Main
         Me.btnAllSmall.ForeColor = System.Drawing.SystemColors.ControlText
         Me.btnAllSmall.Location = New System.Drawing.Point(4, 18)
         Me.btnAllSmall.Name = "btnAllSmall"
-        Me.btnAllSmall.Size = New System.Drawing.Size(24, 20)
+        Me.btnAllSmall.Size = New System.Drawing.Size(24, 25)
         Me.btnAllSmall.TabIndex = 5
         Me.btnAllSmall.Text = "＿"
         Me.ttpManager.SetToolTip(Me.btnAllSmall, "起動中のタイマを全て最小化します。")
@@ -260,9 +260,9 @@ Partial Class F_Main
         '
         Me.btnAllOpen.BackColor = System.Drawing.SystemColors.Control
         Me.btnAllOpen.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.btnAllOpen.Location = New System.Drawing.Point(10, 40)
+        Me.btnAllOpen.Location = New System.Drawing.Point(10, 45)
         Me.btnAllOpen.Name = "btnAllOpen"
-        Me.btnAllOpen.Size = New System.Drawing.Size(33, 32)
+        Me.btnAllOpen.Size = New System.Drawing.Size(33, 27)
         Me.btnAllOpen.TabIndex = 9
         Me.btnAllOpen.Text = "□＿"
         Me.ttpManager.SetToolTip(Me.btnAllOpen, "起動中の全てのタイマを、可視/不可視(最少)化します")
@@ -374,7 +374,7 @@ Partial Class F_Main
         Me.btnVView.ForeColor = System.Drawing.SystemColors.ControlText
         Me.btnVView.Location = New System.Drawing.Point(29, 18)
         Me.btnVView.Name = "btnVView"
-        Me.btnVView.Size = New System.Drawing.Size(22, 20)
+        Me.btnVView.Size = New System.Drawing.Size(22, 25)
         Me.btnVView.TabIndex = 14
         Me.btnVView.Text = "前"
         Me.ttpManager.SetToolTip(Me.btnVView, "起動中の全てのタイマを、前面/背面化します。")

@@ -917,6 +917,9 @@ Public Class F_Main
 
         Try
             usingTimerNum = M_Common.GetActiveTimerProcessNum(_dataTable, rdoActive.Checked)
+            ' The waits below let the 3-second reload run (DoEvents), which would rebuild the rows
+            ' being gone through; it is held off until the loop ends.
+            _IsSuspendRefresh = True
 
             ' Goes through the grid rows in their displayed sort order, so that order decides
             ' which timers start before the cap is reached.
@@ -993,6 +996,7 @@ Public Class F_Main
             Next
             _dgAppointCnt = 0
             _dgAppointIdList.Clear()
+            _IsSuspendRefresh = False
 
         End Try
 

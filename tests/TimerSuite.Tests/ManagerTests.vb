@@ -1,4 +1,5 @@
-' Tests of the manager (003_TimerManager): its start (readme, Cancel ends it, OK lists Main with its counts)
+' Tests of the manager (003_TimerManager): its start (T1 readme: Cancel ends it, OK goes on, "show next
+' time" remembered; T2 OK lists Main with its counts)
 ' and the MainTableAdapter round trip, in a temporary run folder with a copy of the database the build made.
 Imports System.Data.SqlTypes
 Imports System.IO
@@ -78,12 +79,16 @@ Public Class ManagerTests
         Dim settings As Configuration.ApplicationSettingsBase = CType(GetType(Mgr.F_Main).Assembly.GetType("TimerManager.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
         settings("IsShowReadme") = True
 
-        ' Cancel on the readme: Main returns and no manager window was made.
+        ' Cancel on the readme (its "show next time" box shown ticked, then unticked): Main returns, no
+        ' manager window was made, and the readme is still to be shown next time.
         Dim readme As String = Nothing
         Dim managerShown As Boolean = False
+        Dim ticked As Boolean = False
         Assert.Empty(RunMain(Sub(f)
                                  If TypeOf f Is Mgr.DL_Readme AndAlso readme Is Nothing Then
                                      readme = Ctl(f, "txtReadme").Text
+                                     ticked = CType(Ctl(f, "cbxIsNextRead"), CheckBox).Checked
+                                     CType(Ctl(f, "cbxIsNextRead"), CheckBox).Checked = False
                                      CType(Ctl(f, "Cancel_Button"), Button).PerformClick()
                                  ElseIf TypeOf f Is Mgr.F_Main Then
                                      managerShown = True
@@ -92,8 +97,8 @@ Public Class ManagerTests
         Assert.Equal(File.ReadAllText("readme.txt"), readme)
         Assert.Contains("①TimerManager", readme)
         Assert.False(managerShown)
-        ' Mono raises FormClosing (which saves the setting) before the Cancel handler ticks the box.
-        settings("IsShowReadme") = True
+        Assert.True(ticked)
+        Assert.True(CBool(settings("IsShowReadme")))
 
         ' OK: the manager lists Main's rows and counts none running; a row set running is counted at the
         ' next 3-second refresh.
@@ -117,6 +122,24 @@ Public Class ManagerTests
         Assert.Equal("お茶,ゆで卵", names)
         Assert.Equal("2", timerCnt)
         Assert.Equal("0>1", actNum)
+        Assert.True(CBool(settings("IsShowReadme")))
+
+        ' OK with the box unticked: remembered, so the next start goes straight to the manager.
+        _ta.Delete("001")                               '稼働中のタイマは起動時に再起動される
+        Dim readmes As Integer = 0
+        For Each untick As Boolean In {True, False}
+            Assert.Empty(RunMain(Sub(f)
+                                     If TypeOf f Is Mgr.DL_Readme Then
+                                         readmes += 1
+                                         CType(Ctl(f, "cbxIsNextRead"), CheckBox).Checked = Not untick
+                                         CType(Ctl(f, "OK_Button"), Button).PerformClick()
+                                     ElseIf TypeOf f Is Mgr.F_Main Then
+                                         f.Close()
+                                     End If
+                                 End Sub))
+            Assert.False(CBool(settings("IsShowReadme")))
+        Next
+        Assert.Equal(1, readmes)
     End Sub
 
     <Fact>

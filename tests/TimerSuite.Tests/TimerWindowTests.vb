@@ -37,7 +37,10 @@ Public Class TimerWindowTests
         Using t As New Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToArray()
-                                       shown.Add(f.Text & ": " & String.Join(" ", From c As Control In f.Controls Select c.Text))
+                                       ' Mono's message box draws its text, kept in a string field of the form.
+                                       Dim texts = From fi In f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly)
+                                                   Where fi.FieldType Is GetType(String) Select CStr(fi.GetValue(f))
+                                       shown.Add(f.Text & ": " & String.Join(" ", texts.Concat(From c As Control In f.Controls Select c.Text)))
                                        f.Close()
                                    Next
                                End Sub
