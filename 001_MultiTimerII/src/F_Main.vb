@@ -186,7 +186,9 @@ Public Class F_Main
         'メッセージ送信後の処理を行う(非表示時にメッセージを受ける//他アプリからの制御)
         Select Case m.Msg
             ' The WM_COPYDATA payload is "COMMAND" or "COMMAND_arg_arg", split on "_". LOCATION
-            ' needs two numeric arguments, and STSP reads one.
+            ' needs two numeric arguments, and STSP reads one. T_VIEW and U_VIEW arrive as T and U.
+            ' A top-level form's SendToBack does nothing under Mono, so U also lowers the window
+            ' through user32.
             Case &H4A 'WM_COPYDATA
                 MyBase.WndProc(m)
                 'メッセージの受信部
@@ -219,14 +221,15 @@ Public Class F_Main
                     Case "LOCATION"
                         Me.Location = New Point(TcUtilClass.ValueConvert.Null2Int0(myActionData(1)), TcUtilClass.ValueConvert.Null2Int0(myActionData(2)))
                         Me.WindowState = FormWindowState.Normal
-                    Case "T_VIEW"
+                    Case "T"    'T_VIEW
                         'フォームを前面に
                         Me.Activate()
                         Me.BringToFront()
-                    Case "U_VIEW"
+                    Case "U"    'U_VIEW
                         'フォームを背面に
                         Me.Activate()
                         Me.SendToBack()
+                        C_ProcMessage.SetWindowPos(Me.Handle, New IntPtr(1), 0, 0, 0, 0, &H13)   'HWND_BOTTOM, SWP_NOSIZE|SWP_NOMOVE|SWP_NOACTIVATE
                     Case "STSP"
                         Select Case C_StringConverter.Null2Space(myActionData(1))
                             Case "NC"

@@ -1,4 +1,4 @@
-' Window messages between the suite's programs: FindWindow and SendMessage (WM_COPYDATA) of user32.dll.
+' Window messages between the suite's programs: FindWindow, SendMessage (WM_COPYDATA) and SetWindowPos of user32.dll.
 Imports System.Runtime.InteropServices
 
 ''' <summary>
@@ -28,6 +28,13 @@ Public Class C_ProcMessage
     ''' </summary>
     <DllImport("user32.dll", EntryPoint:="SendMessageA", CharSet:=CharSet.Ansi)> _
     Public Shared Function SendMessage(ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As COPYDATASTRUCT) As Integer
+    End Function
+
+    ''' <summary>
+    ''' ウィンドウの重なり順を変更(hWndInsertAfter=1:HWND_BOTTOMで最背面へ)
+    ''' </summary>
+    <DllImport("user32.dll")> _
+    Public Shared Function SetWindowPos(ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal uFlags As Integer) As Boolean
     End Function
 
 End Class

@@ -10,7 +10,12 @@
  * /proc/<pid>/fd/, writes the structure and its string there, and posts the ClientMessage
  * _SWF_PostMessageAtom (hwnd, msg, wParam, lParam) that Mono turns into a WndProc call, with lParam
  * the structure's address in the receiver. Unlike Windows the call does not wait for the receiver's
- * WndProc: it answers 1 once the message is posted, 0 when it cannot be delivered. */
+ * WndProc: it answers 1 once the message is posted, 0 when it cannot be delivered.
+ * SetWindowPos(hwnd, HWND_BOTTOM, ...): lowers the client window's top-level window (its parent, the
+ * one with the title) to the bottom of the stack, which a window manager is asked to do for its frame.
+ * Mono sends a form's Activate when its message loop next runs, and a window manager raises the window
+ * for it, so the lowering is done 200 ms later on a thread of its own; other positions and sizes are
+ * not served. */
 #define _GNU_SOURCE
 #include <X11/Xlib.h>
 #include <X11/extensions/XRes.h>
@@ -240,3 +245,30 @@ int SendMessageA(int hWnd, int msg, int wParam, const struct cds *lParam)
     return ok;
 }
 int SendMessage(int h, int m, int w, const struct cds *l) { return SendMessageA(h, m, w, l); }
+
+static void *lower_later(void *arg)
+{
+    usleep(200000);
+    pthread_mutex_lock(&lock);
+    if (display()) { XLowerWindow(dpy, (Window)arg); XSync(dpy, False); }
+    pthread_mutex_unlock(&lock);
+    return NULL;
+}
+
+/* SetWindowPos as C_ProcMessage declares it; only HWND_BOTTOM (1) is served. */
+int SetWindowPos(Window hWnd, long after, int x, int y, int cx, int cy, unsigned flags)
+{
+    (void)x; (void)y; (void)cx; (void)cy; (void)flags;
+    if (after != 1) return 0;
+    pthread_mutex_lock(&lock);
+    Display *d = display();
+    Window root = 0, parent = 0, *kids = NULL;
+    unsigned n;
+    int ok = d && XQueryTree(d, hWnd, &root, &parent, &kids, &n) && !xerr;
+    pthread_mutex_unlock(&lock);
+    if (kids) XFree(kids);
+    pthread_t t;
+    if (ok && (ok = pthread_create(&t, NULL, lower_later, (void *)(parent == root ? hWnd : parent)) == 0))
+        pthread_detach(t);
+    return ok;
+}

@@ -198,13 +198,14 @@ Public Class ManagerJobsTests
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                 If TypeOf f Is Mgr.F_Main Then
                     If Main Is Nothing AndAlso CType(Member(f, "bgwAudit"), ComponentModel.BackgroundWorker).IsBusy Then Main = CType(f, Mgr.F_Main)
-                ElseIf Not _seen.Add(f) Then
                 ElseIf f.GetType().Name.Contains("MessageBox") Then
+                    Dim b As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(c) c.Text = "Yes" OrElse c.Text = "OK")
+                    If b Is Nothing OrElse Not _seen.Add(f) Then Continue For
                     SyncLock Boxes
                         Boxes.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", AnyMember).GetValue(f)))
                     End SyncLock
-                    Dim b As Button = f.Controls.OfType(Of Button)().First(Function(c) c.Text = "Yes" OrElse c.Text = "OK")
                     f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+                ElseIf Not _seen.Add(f) Then
                 ElseIf TypeOf f Is Mgr.F_AutoCloseMessage Then
                     SyncLock Boxes
                         Boxes.Add("auto: " & Ctl(Of Label)(f, "lblMessage").Text)
@@ -219,11 +220,16 @@ Public Class ManagerJobsTests
 
         ' Runs what on the manager's thread (message boxes it shows are answered meanwhile).
         Public Sub Ui(ByVal what As Action(Of Mgr.F_Main))
-            Main.Invoke(New MethodInvoker(Sub() what(Main)))
+            Ui(Function(f)
+                   what(f)
+                   Return 0
+               End Function)
         End Sub
 
         Public Function Ui(Of T)(ByVal what As Func(Of Mgr.F_Main, T)) As T
-            Return CType(Main.Invoke(New Func(Of T)(Function() what(Main))), T)
+            Dim r As IAsyncResult = Main.BeginInvoke(New Func(Of T)(Function() what(Main)))
+            Assert.True(r.AsyncWaitHandle.WaitOne(120000), "the manager's thread did not answer")
+            Return CType(Main.EndInvoke(r), T)
         End Function
 
         Public Function BoxText() As String
@@ -278,7 +284,7 @@ Public Class ManagerJobsTests
                 Catch ex As Exception
                 End Try
             End If
-            _thread.Join(20000)
+            Assert.True(_thread.Join(60000), "the manager's thread did not end")
         End Sub
     End Class
 
@@ -375,7 +381,7 @@ Public Class ManagerJobsTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             _stop = True
-            _thread.Join(10000)
+            Assert.True(_thread.Join(60000), "the stand-in windows' thread did not end")
         End Sub
     End Class
 

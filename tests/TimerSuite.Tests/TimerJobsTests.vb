@@ -151,6 +151,29 @@ Public Class TimerJobsTests
     End Property
 
     ' Seconds shown on the counting button ("HH:MM:SS", or two lines above 999 hours).
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XOpenDisplay(ByVal name As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XQueryTree(ByVal d As IntPtr, ByVal w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef kids As IntPtr, ByRef n As Integer) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XCloseDisplay(ByVal d As IntPtr) As Integer
+    End Function
+
+    ' The place of the form's top-level X window among the screen's windows, counted from the bottom.
+    Private Shared Function StackPlace(ByVal f As Form) As Integer
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim w As IntPtr = f.Handle, root, parent, kids As IntPtr, n As Integer
+        Do While XQueryTree(d, w, root, parent, kids, n) <> 0 AndAlso parent <> root
+            w = parent
+        Loop
+        XQueryTree(d, root, root, parent, kids, n)
+        Dim place As Integer = Enumerable.Range(0, n).First(Function(i) Runtime.InteropServices.Marshal.ReadIntPtr(kids, i * IntPtr.Size) = w)
+        XCloseDisplay(d)
+        Return place
+    End Function
+
     Private Shared Function Seconds(ByVal f As Tmr.F_Main) As Long
         Dim p() As String = Shown(f).Replace(vbCrLf, "").Split(":"c)
         Return CLng(p(0)) * 3600 + CLng(p(1)) * 60 + CLng(p(2))
@@ -484,11 +507,14 @@ Public Class TimerJobsTests
                  send("STSP_NC", Function() Shown(f) = "00:00:59")     ' counting: left counting
                  send("STSP_AL", Function() Shown(f) = "再起動")
                  send("STSP_AL", Function() Shown(f) = "00:01:00")
-                 ' Minimising and the stacking order need a window manager, which xvfb-run has not: these only arrive.
+                 ' Minimising needs a window manager, which xvfb-run has not: these only arrive.
                  send("SMALL", Function() True)
                  send("OPEN", Function() True)
-                 send("T_VIEW", Function() True)
-                 send("U_VIEW", Function() True)
+                 Dim other As New Form With {.StartPosition = FormStartPosition.Manual, .Location = f.Location}
+                 other.Show()
+                 send("T_VIEW", Function() StackPlace(f) > StackPlace(other))
+                 send("U_VIEW", Function() StackPlace(f) < StackPlace(other))
+                 other.Close()
                  Assert.True(f.Visible)
                  send("CLOSE", Function() Not f.Visible)
                  Assert.Equal("True|30|40", Row("IsUse", "xlocation", "ylocation"))
