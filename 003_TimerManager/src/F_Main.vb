@@ -1528,9 +1528,9 @@ Public Class F_Main
                     ' a plain green (running) or pink (idle) block.
                     Case 0      '起動中、停止中の色を変える
                         If C_ValueConverter.Null2Bool(dgList.Rows(e.RowIndex).Cells(0).Value) Then
-                            e.CellStyle = _Cell0Style_Run
+                            e.CellStyle.ApplyStyle(_Cell0Style_Run)
                         Else
-                            e.CellStyle = _Cell0Style_Idle
+                            e.CellStyle.ApplyStyle(_Cell0Style_Idle)
                         End If
                         e.FormattingApplied = True
 

@@ -414,12 +414,16 @@ Public Class ManagerJobsTests
         Exec("UPDATE Main SET IsUse='True' WHERE ID='001'")
         Assert.True(WaitFor(Function() _ui.Ui(Function(f) Ctl(Of Label)(f, "lblActNum").Text) = "1", 10), "not reloaded")
         Assert.Equal("4", _ui.Ui(Function(f) Ctl(Of Label)(f, "lblTimerCnt").Text))
+        ' The state colour as painted: the left edge of the state cell.
         Dim cells As String = _ui.Ui(Function(f)
                                          Dim g As DataGridView = Ctl(Of DataGridView)(f, "dgList")
-                                         Return String.Join(",", From r As Integer In Enumerable.Range(0, 4)
-                                                                 Let e = New DataGridViewCellFormattingEventArgs(0, r, g.Rows(r).Cells(0).Value, GetType(String), New DataGridViewCellStyle)
-                                                                 Let x = Run(f, "dgList_CellFormatting", g, e)
-                                                                 Select e.CellStyle.BackColor.Name & " " & CStr(g.Rows(r).Cells(4).FormattedValue) & If(r >= 2, " " & CStr(g.Rows(r).Cells(5).FormattedValue), ""))
+                                         Using b As New Bitmap(g.Width, g.Height)
+                                             g.DrawToBitmap(b, New Rectangle(0, 0, g.Width, g.Height))
+                                             Return String.Join(",", From r As Integer In Enumerable.Range(0, 4)
+                                                                     Let c = g.GetCellDisplayRectangle(0, r, False)
+                                                                     Let p = b.GetPixel(c.X + 3, c.Y + c.Height \ 2).ToArgb()
+                                                                     Select {Color.LightPink, Color.LightGreen}.FirstOrDefault(Function(k) k.ToArgb() = p).Name & " " & CStr(g.Rows(r).Cells(4).FormattedValue) & If(r >= 2, " " & CStr(g.Rows(r).Cells(5).FormattedValue), ""))
+                                         End Using
                                      End Function)
         Assert.Equal("LightPink 時間,LightGreen 分,LightPink 秒 残り持ち時間,LightPink 秒 残り持ち時間(P)", cells)
     End Sub
