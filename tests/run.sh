@@ -10,13 +10,14 @@ out=$(mktemp -d)
 export MONO_IOMAP=all
 mkdir -p "$out/home"
 run_tests() {
-  xvfb-run -a -s "-screen 0 1280x1024x24" env HOME="$out/home" XDG_DATA_HOME="$out/home/.local/share" XDG_CONFIG_HOME="$out/home/.config" LD_PRELOAD="$PWD/run/libuser32.so" LD_LIBRARY_PATH="$PWD/run" \
+  timeout -k 10 600 xvfb-run -a -s "-screen 0 1280x1024x24" env HOME="$out/home" XDG_DATA_HOME="$out/home/.local/share" XDG_CONFIG_HOME="$out/home/.config" LD_PRELOAD="$PWD/run/libuser32.so" LD_LIBRARY_PATH="$PWD/run" \
     mono "$runner" tests/TimerSuite.Tests/bin/Debug/TimerSuite.Tests.dll -parallel none -noshadow -xml "$out/results.xml" "$@"
 }
 run_tests "$@"
 rc=$?
 # The tests run several UI threads in one process, which libgdiplus's font code does not always
-# survive (a native crash, no results written): such a run is made once more.
+# survive (a native crash, after which Mono's crash report may hang; no results written): such a
+# run, stopped after 10 minutes at most, is made once more.
 if [ ! -s "$out/results.xml" ]; then
   echo "the test host crashed; running the tests again"
   rm -rf "$out/home"; mkdir -p "$out/home"
