@@ -126,7 +126,6 @@ Partial Class DL_Convert
         Me.nudH.Name = "nudH"
         Me.nudH.Size = New System.Drawing.Size(73, 23)
         Me.nudH.TabIndex = 31
-        Me.nudH.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ttpConvert.SetToolTip(Me.nudH, "0～65535まで")
         '
         'lblInputH
@@ -171,7 +170,6 @@ Partial Class DL_Convert
         Me.nudM.Name = "nudM"
         Me.nudM.Size = New System.Drawing.Size(90, 23)
         Me.nudM.TabIndex = 32
-        Me.nudM.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ttpConvert.SetToolTip(Me.nudM, "0～59まで")
         '
         'Label4
@@ -192,7 +190,6 @@ Partial Class DL_Convert
         Me.nudS.Name = "nudS"
         Me.nudS.Size = New System.Drawing.Size(90, 23)
         Me.nudS.TabIndex = 33
-        Me.nudS.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ttpConvert.SetToolTip(Me.nudS, "0～59まで")
         '
         'grpTimeSpan
@@ -253,7 +250,6 @@ Partial Class DL_Convert
         Me.nudTimerValue.Name = "nudTimerValue"
         Me.nudTimerValue.Size = New System.Drawing.Size(192, 23)
         Me.nudTimerValue.TabIndex = 61
-        Me.nudTimerValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ttpConvert.SetToolTip(Me.nudTimerValue, "選択した時間単位のタイマ値です" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "タイムアウト時刻指定の場合は、変換単位に補正されます" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "変換値を手入力で変更できます")
         '
         'btnBlanch2Full
@@ -288,7 +284,6 @@ Partial Class DL_Convert
         Me.nudDay.Name = "nudDay"
         Me.nudDay.Size = New System.Drawing.Size(73, 23)
         Me.nudDay.TabIndex = 21
-        Me.nudDay.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ttpConvert.SetToolTip(Me.nudDay, "0～2730まで" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "タイマ値からの変換の場合は、24時間単位の日数になります。" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "（例：２４～２５時間の場合は１日、２４時間未満の場" & _
                 "合は０日）")
         '

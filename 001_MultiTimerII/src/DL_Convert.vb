@@ -96,11 +96,6 @@ Public Class DL_Convert
 
     Public Sub New()
         InitializeComponent()
-        ' Mono lays the edit box of a NumericUpDown under its spin buttons, where right-aligned
-        ' digits are hidden.
-        For Each nud As NumericUpDown In {nudDay, nudH, nudM, nudS, nudTimerValue}
-            nud.TextAlign = HorizontalAlignment.Left
-        Next
     End Sub
 
     Private Sub DL_Convert_Load(sender As Object, e As EventArgs) Handles Me.Load

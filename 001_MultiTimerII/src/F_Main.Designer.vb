@@ -69,7 +69,6 @@ Partial Class F_Main
         Me.nudTimer.Name = "nudTimer"
         Me.nudTimer.Size = New System.Drawing.Size(82, 19)
         Me.nudTimer.TabIndex = 20
-        Me.nudTimer.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ttpTimer.SetToolTip(Me.nudTimer, "計測単位に応じた数値を入力します" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "最大許容値は、" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "時間：65" & _
                 "536時間まで" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "分　：65535時間59分まで(3935640分)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "秒　：65535時間59分59秒まで(2359295" & _
                 "99秒)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "各数値を超える値を入力した場合、最大許容値に補正します" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "０は即時" & _

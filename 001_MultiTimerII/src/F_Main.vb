@@ -34,9 +34,6 @@ Public Class F_Main
     Public Sub New()
         InitializeComponent()
         AddHandler grpUnit.MouseDown, AddressOf ctrl_MouseDown
-        ' Mono lays the edit box of a NumericUpDown under its spin buttons, where right-aligned
-        ' digits are hidden.
-        nudTimer.TextAlign = HorizontalAlignment.Left
     End Sub
 
 #Region "クラス内状態保持(有排他での保持)"

@@ -271,7 +271,6 @@ Partial Class DL_CopyTimer
         Me.nudTimer.Name = "nudTimer"
         Me.nudTimer.Size = New System.Drawing.Size(82, 19)
         Me.nudTimer.TabIndex = 20
-        Me.nudTimer.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.tltCopyTimer.SetToolTip(Me.nudTimer, "タイマ値を入力します")
         '
         'GroupBox2
@@ -397,7 +396,6 @@ Partial Class DL_CopyTimer
         Me.nudMakeNum.Name = "nudMakeNum"
         Me.nudMakeNum.Size = New System.Drawing.Size(49, 19)
         Me.nudMakeNum.TabIndex = 0
-        Me.nudMakeNum.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.tltCopyTimer.SetToolTip(Me.nudMakeNum, "追加・複写するタイマ数を入力します" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "登録可能数を越えた入力は、現在登録可能な数に強制します" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10))
         Me.nudMakeNum.Value = New Decimal(New Integer() {1, 0, 0, 0})
         '
