@@ -5,26 +5,13 @@ Imports System.IO
 Imports GarvaNex.Common
 
 Public Class DbTests
-    Implements IDisposable
+    Inherits TempDbTest
 
-    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "dbtests_" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly _oldDataDirectory As Object = AppDomain.CurrentDomain.GetData("DataDirectory")
-    Private ReadOnly _dbc As TcDbClassLite
     Private Const T As TcDbClassLite.FILETYPE = TcDbClassLite.FILETYPE.SQLCE
 
+    ' The programs' connection string, with |DataDirectory| pointed at the temporary folder.
     Public Sub New()
-        ' The programs' connection string, with |DataDirectory| pointed at the temporary folder.
-        Directory.CreateDirectory(Path.Combine(_dir, "Data"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../run/Data/DB_Timer.sdf"), Path.Combine(_dir, "Data/DB_Timer.sdf"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", _dir)
-        _dbc = New TcDbClassLite("Data Source=|DataDirectory|\Data\DB_Timer.sdf;Password=YOUR_DB_PASSWORD;Persist Security Info=True", "", T)
-        _dbc.UpdateData("DELETE FROM Main", T)
-        _dbc.UpdateData("DELETE FROM Media", T)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        AppDomain.CurrentDomain.SetData("DataDirectory", _oldDataDirectory)
-        Directory.Delete(_dir, True)
+        MyBase.New("Data Source=|DataDirectory|\Data\DB_Timer.sdf;Password=YOUR_DB_PASSWORD;Persist Security Info=True", T)
     End Sub
 
     ' A Main row as DL_DBManager.ImportData inserts it.

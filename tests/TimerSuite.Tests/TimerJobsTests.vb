@@ -8,37 +8,22 @@ Imports GarvaNex.Common
 Imports Tmr = MultiTimer_II
 
 Public Class TimerJobsTests
-    Implements IDisposable
+    Inherits TempDbTest
 
-    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "tmrjobs_" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly _oldDataDirectory As Object = AppDomain.CurrentDomain.GetData("DataDirectory")
-    Private ReadOnly _oldCwd As String = Environment.CurrentDirectory
-    Private ReadOnly _dbc As TcDbClassLite
     ' F_Main loads the row whose ID is the process's first argument: in the test host, the test assembly's path.
     Private ReadOnly _id As String = Environment.GetCommandLineArgs()(1)
     Private Const T As TcDbClassLite.FILETYPE = TcDbClassLite.FILETYPE.SDF
     Private Const Manager As String = "マルチタイマ-II管理"
 
     Public Sub New()
+        MyBase.New("Data Source=|DataDirectory|\Data\DB_Timer.sdf", T)
         AlsaSink.Start()
-        Directory.CreateDirectory(Path.Combine(_dir, "Data"))
         Directory.CreateDirectory(Path.Combine(_dir, "Media"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../run/Data/DB_Timer.sdf"), Path.Combine(_dir, "Data/DB_Timer.sdf"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", _dir)
-        _dbc = New TcDbClassLite("Data Source=|DataDirectory|\Data\DB_Timer.sdf", "", T)
-        _dbc.UpdateData("DELETE FROM Main", T)
-        _dbc.UpdateData("DELETE FROM Media", T)
         ' DL_Media lists the system sounds of Media beside the program (no Windows folder here): two 1-second tones.
         For Each name As String In {"chimes", "ding"}
             MediaTests.Run("sox", "-n -r 22050 -c 1 -b 16 """ & Path.Combine(_dir, "Media", name & ".wav") & """ synth 1 sine 440")
         Next
         Environment.CurrentDirectory = _dir
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.CurrentDirectory = _oldCwd
-        AppDomain.CurrentDomain.SetData("DataDirectory", _oldDataDirectory)
-        Directory.Delete(_dir, True)
     End Sub
 
 #Region "helpers"
@@ -592,7 +577,8 @@ Public Class TimerJobsTests
                  Dim f = Open()
                  Pump(1200)
                  If shows.Contains(":") Then
-                     Assert.InRange(Seconds(f), CLng(TimeSpan.Parse(shows).TotalSeconds) - 1, CLng(TimeSpan.Parse(shows).TotalSeconds))
+                     ' The load and the 1.2 s pump may take up to 3 s off a running timer.
+                     Assert.InRange(Seconds(f), CLng(TimeSpan.Parse(shows).TotalSeconds) - 3, CLng(TimeSpan.Parse(shows).TotalSeconds))
                  Else
                      Assert.Equal(shows, Shown(f))
                  End If

@@ -7,27 +7,12 @@ Imports GarvaNex.Common
 Imports Tmr = MultiTimer_II
 
 Public Class TimerWindowTests
-    Implements IDisposable
+    Inherits TempDbTest
 
-    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "tmrtests_" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly _oldDataDirectory As Object = AppDomain.CurrentDomain.GetData("DataDirectory")
-    Private ReadOnly _oldCwd As String = Environment.CurrentDirectory
-    Private ReadOnly _dbc As TcDbClassLite
     Private Const T As TcDbClassLite.FILETYPE = TcDbClassLite.FILETYPE.SDF
 
     Public Sub New()
-        Directory.CreateDirectory(Path.Combine(_dir, "Data"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../run/Data/DB_Timer.sdf"), Path.Combine(_dir, "Data/DB_Timer.sdf"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", _dir)
-        _dbc = New TcDbClassLite("Data Source=|DataDirectory|\Data\DB_Timer.sdf", "", T)
-        _dbc.UpdateData("DELETE FROM Main", T)
-        _dbc.UpdateData("DELETE FROM Media", T)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.CurrentDirectory = _oldCwd
-        AppDomain.CurrentDomain.SetData("DataDirectory", _oldDataDirectory)
-        Directory.Delete(_dir, True)
+        MyBase.New("Data Source=|DataDirectory|\Data\DB_Timer.sdf", T)
     End Sub
 
     ' Runs what with a timer that closes every message box shown meanwhile (one would otherwise wait
