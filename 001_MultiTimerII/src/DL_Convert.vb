@@ -100,7 +100,6 @@ Public Class DL_Convert
 
     Private Sub DL_Convert_Load(sender As Object, e As EventArgs) Handles Me.Load
         _IsLoading = True
-        _BaseTime = Now
         nudTimerValue.Maximum = 235929599       '秒単位の最大(65535時間59分59秒)
         nudDay.Maximum = 2730                   '日の最大(現在2730日)
         ' 65536 is allowed only in the hour unit; rdo_CheckedChanged lowers it to 65535 for the
@@ -111,6 +110,7 @@ Public Class DL_Convert
         rdoEqualAfter.Checked = True
 
         dtpTimeoutDay.MinDate = Now                         '今日から
+        _BaseTime = Now
         dtpTimeoutDay.MaxDate = DateAdd(DateInterval.Day, 2730, _BaseTime)   '2730日先まで
 
         Me.MaximumSize = Me.Size        'MAXサイズをロードサイズに固定

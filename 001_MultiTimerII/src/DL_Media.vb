@@ -32,6 +32,7 @@ Public Class DL_Media
 
     Public Sub New()
         InitializeComponent()
+        Me.MaximumSize = Me.Size        'MAXサイズを(フォントで拡大縮小した)サイズに固定
     End Sub
 
     ''' <summary>

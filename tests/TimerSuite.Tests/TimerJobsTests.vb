@@ -323,6 +323,10 @@ Public Class TimerJobsTests
                          Dim n = Function(box As String) Ctl(Of NumericUpDown)(dl, box)
                          Dim values = Function() String.Join(",", From b In {"nudDay", "nudH", "nudM", "nudS", "nudTimerValue"} Select CStr(n(b).Value))
                          seen.Add(values())
+                         ' クリア empties every box and leaves the dialog open.
+                         n("nudDay").Value = 1 : n("nudH").Value = 2
+                         Btn(dl, "btnClear").PerformClick()
+                         seen.Add(values() & "," & dl.Visible)
                          n("nudDay").Value = 1 : n("nudH").Value = 2 : n("nudM").Value = 3 : n("nudS").Value = 4
                          Ctl(Of RadioButton)(dl, "rdoS").Checked = True
                          Btn(dl, "btnBlanch2Full").PerformClick()
@@ -338,8 +342,8 @@ Public Class TimerJobsTests
                          Btn(dl, "btnFull2Blanch").PerformClick()
                          Btn(dl, "OK_Button").PerformClick()
                          End Sub)
-                     Assert.Equal({"0,2,5,0,125", "0,26,3,4,93784", "1,26,3,4,93784"}, seen.Take(3))
-                     Assert.InRange(CInt(seen(3)), 0, 2)
+                     Assert.Equal({"0,2,5,0,125", "0,0,0,0,0,True", "0,26,3,4,93784", "1,26,3,4,93784"}, seen.Take(4))
+                     Assert.InRange(CInt(seen(4)), 0, 2)
                      Dim value As Decimal = Ctl(Of NumericUpDown)(f, "nudTimer").Value
                      Assert.InRange(value, 1D, 2 * 86400D)
                      Assert.True(Ctl(Of RadioButton)(f, "rdoS").Checked)
@@ -418,6 +422,32 @@ Public Class TimerJobsTests
         Dim r As DataRow = _dbc.SelectData("SELECT * FROM Media", T, TcDbClassLite.TRN_TYPE.NONE).Tables(0).Rows(0)
         Assert.Equal({_id, media, "True", "True", "True"},
                      {r("ID").ToString, r("mediapath").ToString, r("isautorepeat").ToString, r("issystemsound").ToString, r("isuse").ToString})
+    End Sub
+
+    ' M6 under a window manager (jwm, as the README starts the suite): the alarm dialog, laid out larger by the font
+    ' scaling, shows every control inside it.
+    <Fact>
+    Public Sub AlarmDialog_FitsUnderAWindowManager()
+        AddRow(_id, "紅茶", 2, 60, Now)
+        Dim outside As String = Nothing
+        Using wm As Process = Process.Start(New ProcessStartInfo("jwm") With {.UseShellExecute = False})
+            Try
+                Thread.Sleep(1000)
+                OnUi(Sub()
+                         Dim f = Open()
+                         WithDialog(Of Tmr.DL_Media)(Sub() Btn(f, "btnSound").PerformClick(),
+                             Sub(dl)
+                                 Pump(1000)
+                                 outside = String.Join(",", From c In dl.Controls.Cast(Of Control)() Where Not dl.ClientRectangle.Contains(c.Bounds) Select c.Name)
+                                 dl.Close()
+                             End Sub)
+                         f.Close()
+                     End Sub)
+            Finally
+                wm.Kill()
+            End Try
+        End Using
+        Assert.Equal("", outside)
     End Sub
 
     ' The user in the alarm dialog: ファイル選択, types file into Mono's open dialog and presses Open (again after
