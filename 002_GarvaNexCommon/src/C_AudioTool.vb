@@ -15,9 +15,10 @@ Public Class C_AudioTool
     Private _IsPlayStop As Boolean = False ''' <summary>バックグラウンド再生停止フラグ</summary>
     ''' <summary>
     ''' My.Computer.Audio of the creating context: play and stop must reach the same player, and
-    ''' My.Computer differs in a call made through Control.Invoke from another thread.
+    ''' My.Computer differs in a call made through Control.Invoke from another thread. Played through
+    ''' its stand-in (stubs/VBDevices), which checks the file before playing as Windows does.
     ''' </summary>
-    Private _Audio As Microsoft.VisualBasic.Devices.Audio = My.Computer.Audio
+    Private _Audio As VBDevices.Audio = New VBDevices.Audio(My.Computer.Audio)
 
     Public Property PlayStyle() As PLAY_STYLE
         Get

@@ -234,6 +234,23 @@ Public Class MediaTests
         Assert.True(AlsaSink.Bytes > 44100, "returned before the tone was played")
     End Sub
 
+    <Fact>
+    Public Sub AudioTool_PlaysMp3ThroughMediaPlayer()
+        Dim a As New C_AudioTool() With {.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE}
+        Dim f = Path.Combine(_dir, "tone.mp3")
+        Run("sox", "-n -r 44100 -c 1 """ & f & """ synth 2 sine 440")
+        AlsaSink.Clear()
+        Assert.True(a.PlayAutoModuleSelect(f))
+        Assert.True(WaitFor(Function() AlsaSink.Bytes > 2 * 44100), "the MP3 did not play")
+    End Sub
+
+    <Fact>
+    Public Sub AudioTool_MissingFileDoesNotEndTheProgram()
+        Dim a As New C_AudioTool() With {.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE}
+        Assert.True(a.PlayAutoModuleSelect(Path.Combine(_dir, "none.mp3")))
+        Thread.Sleep(1500)
+    End Sub
+
     ' ---- L11 voice recognition ----
 
     Private Const Grammar As String =
