@@ -757,6 +757,7 @@ Partial Class F_Main
         Me.processid.Name = "processid"
         Me.processid.ReadOnly = True
         Me.processid.Visible = False
+        Me.processid.Width = 5
         '
         'xlocation
         '
@@ -765,6 +766,7 @@ Partial Class F_Main
         Me.xlocation.Name = "xlocation"
         Me.xlocation.ReadOnly = True
         Me.xlocation.Visible = False
+        Me.xlocation.Width = 5
         '
         'ylocation
         '
@@ -773,6 +775,7 @@ Partial Class F_Main
         Me.ylocation.Name = "ylocation"
         Me.ylocation.ReadOnly = True
         Me.ylocation.Visible = False
+        Me.ylocation.Width = 5
         '
         'CopyTimer
         '

@@ -252,6 +252,16 @@ Public Class ManagerJobsTests
                End Sub)
         End Sub
 
+        ' Clicks the cell (column name, row index) as a user does: the pointer through the X server (xdotool).
+        Public Sub MouseClickCell(ByVal column As String, ByVal row As Integer)
+            Dim p As Point = Ui(Function(f)
+                                    Dim g As DataGridView = Ctl(Of DataGridView)(f, "dgList")
+                                    Dim r As Rectangle = g.GetCellDisplayRectangle(g.Columns(column).Index, row, False)
+                                    Return g.PointToScreen(New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                                End Function)
+            Process.Start(New ProcessStartInfo("xdotool", "mousemove --sync " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False}).WaitForExit()
+        End Sub
+
         ' The 3-second reload, run now.
         Public Sub Refresh()
             Ui(Sub(f) Run(f, "RefreshTable"))
@@ -646,7 +656,9 @@ Public Class ManagerJobsTests
                End Sub)
         Assert.False(Found("Ｂ") OrElse Found("Ｃ"))
         ' A check outlives the 3-second reload and a sort; ソートリセット orders by ID again.
-        _ui.ClickCell("appoint", 2)
+        _ui.MouseClickCell("appoint", 2)
+        WaitFor(Function() _ui.Checked() = "Ｃ/1/1", 5)
+        Assert.Equal("Ｃ/1/1", _ui.Checked())
         _ui.Refresh()
         _ui.Ui(Sub(f) Ctl(Of DataGridView)(f, "dgList").Sort(Ctl(Of DataGridView)(f, "dgList").Columns(2), ComponentModel.ListSortDirection.Descending))
         Assert.Equal("Ｃ,Ｂ,Ａ稼働", _ui.GridNames())
@@ -663,7 +675,8 @@ Public Class ManagerJobsTests
         Assert.False(Found("Ｂ"))
         Assert.Equal("/0/0", _ui.Checked())
         ' ✔解除
-        _ui.ClickCell("appoint", 1)
+        _ui.MouseClickCell("appoint", 1)
+        WaitFor(Function() _ui.Checked() = "Ｂ/1/1", 5)
         Assert.Equal("Ｂ/1/1", _ui.Checked())
         _ui.Ui(Sub(f) Click(f, "btnAppointClear"))
         Assert.Equal("/0/0", _ui.Checked())
