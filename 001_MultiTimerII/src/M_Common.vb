@@ -1,6 +1,5 @@
 Imports System.Data.SqlTypes
 Imports GarvaNex.Common.SQLServerUtil
-Imports GarvaNex.Common
 
 Module M_Common
 
