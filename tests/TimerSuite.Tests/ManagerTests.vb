@@ -6,32 +6,17 @@ Imports System.IO
 Imports Mgr = TimerManager
 
 Public Class ManagerTests
-    Implements IDisposable
+    Inherits TempDbTest
 
-    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "mgrtests_" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly _oldDataDirectory As Object = AppDomain.CurrentDomain.GetData("DataDirectory")
-    Private ReadOnly _oldCwd As String = Environment.CurrentDirectory
     Private ReadOnly _ta As Mgr.DSS_TimerTableAdapters.MainTableAdapter
 
     Public Sub New()
         ' The manager reads readme.txt and Data\DB_Timer.sdf from the current directory, the adapters
         ' |DataDirectory|\Data\DB_Timer.sdf.
-        Dim run As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../run")
-        Directory.CreateDirectory(Path.Combine(_dir, "Data"))
-        File.Copy(Path.Combine(run, "Data/DB_Timer.sdf"), Path.Combine(_dir, "Data/DB_Timer.sdf"))
-        File.Copy(Path.Combine(run, "readme.txt"), Path.Combine(_dir, "readme.txt"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", _dir)
+        MyBase.New("Data Source=|DataDirectory|\Data\DB_Timer.sdf", GarvaNex.Common.TcDbClassLite.FILETYPE.SDF)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../run/readme.txt"), Path.Combine(_dir, "readme.txt"))
         Environment.CurrentDirectory = _dir
         _ta = New Mgr.DSS_TimerTableAdapters.MainTableAdapter
-        For Each r As Mgr.DSS_Timer.MainRow In _ta.GetData()
-            _ta.Delete(r.ID)
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.CurrentDirectory = _oldCwd
-        AppDomain.CurrentDomain.SetData("DataDirectory", _oldDataDirectory)
-        Directory.Delete(_dir, True)
     End Sub
 
     Private Shared Function Ctl(ByVal f As Form, ByVal name As String) As Control
