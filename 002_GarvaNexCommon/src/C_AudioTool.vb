@@ -130,9 +130,11 @@ Public Class C_AudioTool
             _MediaPlayer.URL = _File
             _MediaPlayer.controls.play()
             '' 再生開始を待つ
-            Do Until _MediaPlayer.playState = WMPLib.WMPPlayState.wmppsPlaying
-                ' Polls once per second until the player reports Playing; the state checks below
-                ' assume playback has started.
+            Do While Not _IsPlayStop AndAlso (_MediaPlayer.playState = WMPLib.WMPPlayState.wmppsTransitioning _
+                OrElse _MediaPlayer.playState = WMPLib.WMPPlayState.wmppsBuffering OrElse _MediaPlayer.playState = WMPLib.WMPPlayState.wmppsWaiting)
+                ' Polls once per second while the player prepares the file. A stop request, or a player that
+                ' cannot open the file or has already played it to the end, ends the wait; the loop below
+                ' then stops, ends or (BGMLOOP) starts the file again.
                 Threading.Thread.Sleep(1000)
             Loop
 
@@ -175,8 +177,11 @@ Public Class C_AudioTool
         Catch ex As Exception
             Dim tmp = ex
         Finally
-            ' The player reference is always cleared when the worker ends, whether normally or by
-            ' exception.
+            ' The player is released (a COM object on Windows; the stand-in is none) and its reference
+            ' cleared when the worker ends, whether normally or by exception.
+            If _MediaPlayer IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(_MediaPlayer) Then
+                Runtime.InteropServices.Marshal.ReleaseComObject(_MediaPlayer)
+            End If
             _MediaPlayer = Nothing
         End Try
     End Sub

@@ -62,6 +62,7 @@ Public Class C_VoiceMessage
     Private _IsInnerVoice As Boolean = True    ''' <summary>内蔵音読しか行わない（デフォルトTrue）</summary>
     Private _IsLoop As Boolean = False    ''' <summary>複数繰り返しの場合はTrueとする（デフォルトFalse）</summary>
     Private _spl As System.Media.SoundPlayer = Nothing
+    Private Shared _DirectSpl As System.Media.SoundPlayer = Nothing ''' <summary>DirectVoiceのループ再生プレイヤー（VoiceStopで停止）</summary>
 
     Private _WordsHash As NameValueCollection ''' <summary>単語を格納ハッシュ</summary>
     ''' <summary>
@@ -114,6 +115,7 @@ Public Class C_VoiceMessage
     ''' <remarks></remarks>
     Public Sub Voice(ByVal msg As String)
 
+        Dim sc As Synthesis.SpeechSynthesizer = Nothing
         Try
 
             '' 指定された文字列を事前置換を行い、ハッシュを元の文字列に変換する
@@ -126,7 +128,7 @@ Public Class C_VoiceMessage
             If _IsInnerVoice Then
                 '' 内蔵エンジンによる発声を行う
 
-                Dim sc As New Synthesis.SpeechSynthesizer()
+                sc = New Synthesis.SpeechSynthesizer()
                 Dim ci As CultureInfo = CultureInfo.InstalledUICulture
                 ' Only the first voice for the installed UI culture is tried; if it is not ja-JP
                 ' nothing is spoken. With no voices for that culture the loop never runs and the
@@ -144,7 +146,8 @@ Public Class C_VoiceMessage
                 '' 音声出力デバイス設定
 
                 Dim ppb As New Synthesis.PromptBuilder()
-                ' Each call creates a new player in _spl; VoiceStop can stop only the latest one.
+                ' Each call creates a new player in _spl; the previous one is stopped and released first.
+                VoiceStop()
                 _spl = New System.Media.SoundPlayer
                 _spl.Stream = New System.IO.MemoryStream
 
@@ -213,6 +216,8 @@ Public Class C_VoiceMessage
         Catch ex As Exception
             ' All errors are swallowed; the caller gets no result from Voice.
             Dim tmp = ex
+        Finally
+            If sc IsNot Nothing Then sc.Dispose()
         End Try
 
     End Sub
@@ -230,9 +235,10 @@ Public Class C_VoiceMessage
     Public Shared Function DirectVoice(ByVal msg As String, Optional ByVal rate As Integer = 0, Optional ByVal vol As Integer = 100, Optional ByVal isWait As Boolean = False, Optional ByVal isLoop As Boolean = False) As Boolean
         ' Returns False when the first voice is not ja-JP, rate or volume is out of range, or any
         ' step throws.
+        Dim sc As Synthesis.SpeechSynthesizer = Nothing
         Try
 
-            Dim sc As New Synthesis.SpeechSynthesizer()
+            sc = New Synthesis.SpeechSynthesizer()
             Dim ci As CultureInfo = CultureInfo.InstalledUICulture
             For Each ivo As Synthesis.InstalledVoice In sc.GetInstalledVoices(ci)
                 sc.SelectVoice(ivo.VoiceInfo.Name)
@@ -275,6 +281,11 @@ Public Class C_VoiceMessage
                 spl.PlaySync()
             ElseIf isLoop Then
                 spl.PlayLooping()
+                ' The looping player is kept, not disposed, so that VoiceStop can stop it (an earlier
+                ' one is stopped).
+                If _DirectSpl IsNot Nothing Then _DirectSpl.Stop()
+                _DirectSpl = spl
+                Return True
             Else
                 spl.Play()
             End If
@@ -287,6 +298,8 @@ Public Class C_VoiceMessage
         Catch ex As Exception
             Dim tmp = ex
             Return False
+        Finally
+            If sc IsNot Nothing Then sc.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -296,6 +309,13 @@ Public Class C_VoiceMessage
     ''' <remarks></remarks>
     Public Function VoiceStop() As Boolean
         Try
+            ' A looping DirectVoice is stopped too.
+            If _DirectSpl IsNot Nothing Then
+                _DirectSpl.Stop()
+                _DirectSpl.Dispose()
+                _DirectSpl = Nothing
+                If _spl Is Nothing Then Return True
+            End If
             If _spl Is Nothing Then
                 Return False
             Else
@@ -433,7 +453,7 @@ Public Class C_VoiceMessage
                 sIndex = outMsg.IndexOf("((")
                 If sIndex < 0 Then Exit Do
                 sIndex += 2
-                eIndex = outMsg.IndexOf("))")
+                eIndex = outMsg.IndexOf("))", sIndex)
                 If eIndex < 0 Then Exit Do
                 ' Example: "((閾値,しきいち))を超えた" registers 閾値 and yields "閾値を超えた"; ExchVoiceSpell
                 ' later speaks it as "しきいちを超えた".

@@ -152,6 +152,15 @@ Public Class MediaTests
     End Sub
 
     <Fact>
+    Public Sub VoiceStop_EndsLoopingDirectVoice()
+        AlsaSink.Clear()
+        Assert.True(C_VoiceMessage.DirectVoice("てすと", isLoop:=True))
+        Assert.True(WaitFor(Function() AlsaSink.Bytes > 200000), "the voice did not keep repeating")
+        Assert.True(New C_VoiceMessage().VoiceStop())
+        Assert.True(StaysSilent())
+    End Sub
+
+    <Fact>
     Public Sub Voice_ExternalReaderGetsOptionAndMessage()
         Dim v As New C_VoiceMessage() With {.OptionParam = "-r 2"}
         Assert.Equal("-r 2 /W:こんにちは", ExternalReaderArgs(v, "こんにちは"))
@@ -239,6 +248,19 @@ Public Class MediaTests
         Dim a As New C_AudioTool() With {.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE}
         Dim f = Path.Combine(_dir, "tone.mp3")
         Run("sox", "-n -r 44100 -c 1 """ & f & """ synth 2 sine 440")
+        AlsaSink.Clear()
+        Assert.True(a.PlayAutoModuleSelect(f))
+        Assert.True(WaitFor(Function() AlsaSink.Bytes > 2 * 44100), "the MP3 did not play")
+    End Sub
+
+    <Fact>
+    Public Sub AudioTool_FileThePlayerCannotOpenDoesNotHoldUpTheNext()
+        Dim a As New C_AudioTool() With {.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE}
+        Dim f = Path.Combine(_dir, "tone.mp3")
+        Run("sox", "-n -r 44100 -c 1 """ & f & """ synth 2 sine 440")
+        ' An empty path box played first (the alarm dialog's test button), then a file.
+        Assert.True(a.PlayAutoModuleSelect(""))
+        Thread.Sleep(1000)
         AlsaSink.Clear()
         Assert.True(a.PlayAutoModuleSelect(f))
         Assert.True(WaitFor(Function() AlsaSink.Bytes > 2 * 44100), "the MP3 did not play")
