@@ -16,8 +16,9 @@ Public Class C_RandomGenerater
 
         ' Generate a random number.
         Dim bytes(0) As Byte
-        Dim gen As New RNGCryptoServiceProvider
-        gen.GetBytes(bytes)
+        Using gen As New RNGCryptoServiceProvider
+            gen.GetBytes(bytes)
+        End Using
 
         ' A single byte gives 0 to 255, so the result is 1 to NumSides for NumSides from 1 to
         ' 256. A NumSides of 0 throws.

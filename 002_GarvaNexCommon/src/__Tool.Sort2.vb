@@ -48,9 +48,9 @@ Public Class C_SortObjectAuto : Implements IComparable
     ' 乱数ありの場合
     Public Sub New()
 
-        ' The seed is the current millisecond, 0 to 999, so instances created within the same
-        ' millisecond draw the same first key.
-        _rnd = New Random(System.DateTime.Now.Millisecond)
+        ' Each instance gets a seed of its own, so instances created at the same moment draw
+        ' different keys.
+        _rnd = New Random(Guid.NewGuid().GetHashCode())
         _rndRange = 0
         _rndMin = 0
         _rndMax = 0
@@ -60,7 +60,7 @@ Public Class C_SortObjectAuto : Implements IComparable
     ' 乱数ありの場合
     Public Sub New(ByVal range As Integer)
 
-        _rnd = New Random()
+        _rnd = New Random(Guid.NewGuid().GetHashCode())
         _rndMin = 0
         _rndMax = 0
         _rndRange = range
@@ -70,7 +70,7 @@ Public Class C_SortObjectAuto : Implements IComparable
     ' 乱数ありの場合
     Public Sub New(ByVal min As Integer, ByVal max As Integer)
 
-        _rnd = New Random()
+        _rnd = New Random(Guid.NewGuid().GetHashCode())
         _rndMin = min
         _rndMax = max
         _rndRange = max - min

@@ -306,7 +306,7 @@ Public Class C_ValueConverter
 
                 Return 0
 
-            ElseIf IsNumeric(obj) AndAlso CInt(obj) = 0 Then
+            ElseIf If(IsNumeric(obj), CInt(obj) = 0, Not CBool(obj)) Then
 
                 Return 0
 

@@ -66,6 +66,8 @@ Public Class LibraryTests
         Assert.All(autos, Sub(a) Assert.InRange(a.Key, 1, 5))
         Array.Sort(autos)
         Assert.True(autos.Zip(autos.Skip(1), Function(a, b) a.Key <= b.Key).All(Function(x) x))
+        ' Instances made one after another draw keys of their own.
+        Assert.True(Enumerable.Range(0, 50).Select(Function(i) New C_SortObjectAuto With {.Obj = i}.Key).Distinct().Count() > 10, "the instances drew the same keys")
     End Sub
 
     Private Shared Function KeyTable(ParamArray keys() As Integer) As DataTable
@@ -103,6 +105,8 @@ Public Class LibraryTests
         Assert.Equal(1.5D, C_ValueConverter.Null2Dec0("1.5"))
         Assert.Equal("False", C_ValueConverter.Bool2String("1"))
         Assert.Equal(1, C_ValueConverter.Bool2Value("True"))
+        Assert.Equal(0, C_ValueConverter.Bool2Value("False"))
+        Assert.Equal(0, C_ValueConverter.Bool2Value(""))
     End Sub
 
     <Fact>
