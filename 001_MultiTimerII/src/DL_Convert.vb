@@ -141,9 +141,10 @@ Public Class DL_Convert
                 secValue = pTotalTime  'タイムアウト秒に変換
         End Select
         If nudH.Value >= 24 Then
-            ' nudH keeps the full hour count and days are shown alongside it, e.g. 50 h gives
-            ' nudDay 2 while nudH stays 50.
+            ' Days are split off the hours, e.g. 50 h gives nudDay 2 and nudH 2, so that ↓ adds them
+            ' back once.
             nudDay.Value = nudH.Value \ 24       '2～2730日単位は４桁に収まるのでそのまま日に設定
+            nudH.Value = nudH.Value Mod 24
         End If
         nudTimerValue.Value = pTotalTime
         lblNow.Text = _BaseTime.ToString("HH:mm:ss")
@@ -158,11 +159,14 @@ Public Class DL_Convert
     ''' <remarks></remarks>
     Private Sub btnD2h_Click(sender As Object, e As EventArgs) Handles btnD2h.Click
         If nudDay.Value > 0 Then
-            ' Folds days into hours, capped at 65536 hours; 2730 days is 65520 hours.
+            ' Folds days into hours, capped at the unit's hour maximum (65536, or 65535 in the minute
+            ' and second units); 2730 days is 65520 hours. The folded hours are a count, so the
+            ' limits SetDaydiff put on the hour input (the clock hour in 前) no longer apply.
+            nudH.Maximum = If(rdoH.Checked, 65536, 65535)
             If (nudDay.Value * 24) + nudH.Value >= 65536 Then
                 '時間が最大値を超える場合は、最大値にする。
                 nudDay.Value = 2730
-                nudH.Value = 65536
+                nudH.Value = nudH.Maximum
             Else
                 nudH.Value = (nudDay.Value * 24) + nudH.Value
             End If
@@ -182,6 +186,11 @@ Public Class DL_Convert
         nudH.Value = 0
         nudM.Value = 0
         nudS.Value = 0
+        ' The result is a count, to which the limits SetDaydiff put on the inputs (the clock time in
+        ' 前, fewer hours for later days in 以降) do not apply.
+        nudH.Maximum = If(rdoH.Checked, 65536, 65535)
+        nudM.Maximum = 59
+        nudS.Maximum = 59
         pTotalTime = nudTimerValue.Value
 
         Select Case pTimeSpan
@@ -220,6 +229,7 @@ Public Class DL_Convert
         If nudH.Value >= 24 Then
             '２４時間を超える場合は２４時間で割って日数と残りの時間を表示
             nudDay.Value = nudH.Value \ 24
+            nudH.Value = nudH.Value Mod 24
         Else
             '２４時間未満の場合
             nudDay.Value = 0
@@ -305,6 +315,7 @@ Public Class DL_Convert
             ' pTotalTime is only updated when the conversion completes without an exception.
             pTotalTime = CLng(nudTimerValue.Value)
         Catch ex As Exception
+            MessageBox.Show("変換できない値です。" + vbCrLf + ex.Message, "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 

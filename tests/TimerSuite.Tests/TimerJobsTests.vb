@@ -314,7 +314,7 @@ Public Class TimerJobsTests
     ' and back (↑), or a timeout day and clock time into seconds from now; 適用 hands value and unit to the timer.
     <Fact>
     Public Sub Converter_ConvertsBothWaysAndHandsBack()
-        AddRow(_id, "紅茶", 1, 125, Now)
+        AddRow(_id, "紅茶", 1, 1565, Now)
         OnUi(Sub()
                  Dim f = Open()
                  Dim seen As New List(Of String)
@@ -333,17 +333,30 @@ Public Class TimerJobsTests
                          seen.Add(values())
                          Btn(dl, "btnFull2Blanch").PerformClick()
                          seen.Add(values())
-                         ' Timeout tomorrow at 12:00:00, in seconds from now.
+                         Btn(dl, "btnBlanch2Full").PerformClick()
+                         seen.Add(values())
+                         ' 前 (hour box limited to the clock hour): ↑ still breaks down, and a later day folds into hours.
+                         Ctl(Of RadioButton)(dl, "rdoBefore").Checked = True
+                         Btn(dl, "btnFull2Blanch").PerformClick()
+                         seen.Add(values())
+                         Ctl(Of DateTimePicker)(dl, "dtpTimeoutDay").Value = Today.AddDays(3)
+                         Dim days As Decimal = n("nudDay").Value
+                         seen.Add(String.Join(" / ", TimerWindowTests.MessageBoxesOf(Sub() Btn(dl, "btnBlanch2Full").PerformClick())) & "|" & (days > 0 AndAlso n("nudTimerValue").Value = days * 86400))
+                         Ctl(Of RadioButton)(dl, "rdoEqualAfter").Checked = True
+                         ' Timeout tomorrow at 12:00:00, in seconds from now; hour 30 is refused with a message.
                          Ctl(Of RadioButton)(dl, "rdoClockValue").Checked = True
                          Ctl(Of DateTimePicker)(dl, "dtpTimeoutDay").Value = Today.AddDays(1)
+                         n("nudH").Value = 30
+                         seen.Add(String.Join(" / ", TimerWindowTests.MessageBoxesOf(Sub() Btn(dl, "btnBlanch2Full").PerformClick())))
                          n("nudH").Value = 12
                          Btn(dl, "btnBlanch2Full").PerformClick()
                          seen.Add(Math.Abs(n("nudTimerValue").Value - CDec((Today.AddDays(1).AddHours(12) - Now).TotalSeconds)).ToString("0"))
                          Btn(dl, "btnFull2Blanch").PerformClick()
                          Btn(dl, "OK_Button").PerformClick()
                          End Sub)
-                     Assert.Equal({"0,2,5,0,125", "0,0,0,0,0,True", "0,26,3,4,93784", "1,26,3,4,93784"}, seen.Take(4))
-                     Assert.InRange(CInt(seen(4)), 0, 2)
+                     Assert.Equal({"1,2,5,0,1565", "0,0,0,0,0,True", "0,26,3,4,93784", "1,2,3,4,93784", "0,26,3,4,93784", "1,2,3,4,93784", "|True"}, seen.Take(7))
+                     Assert.Contains("変換できない値です", seen(7))
+                     Assert.InRange(CInt(seen(8)), 0, 2)
                      Dim value As Decimal = Ctl(Of NumericUpDown)(f, "nudTimer").Value
                      Assert.InRange(value, 1D, 2 * 86400D)
                      Assert.True(Ctl(Of RadioButton)(f, "rdoS").Checked)
