@@ -58,10 +58,12 @@ Public Class C_SoundCtrl
             Else
                 ' Style is set before playing so loop or once applies to this playback.
                 _AudioUtil.PlayStyle = _PlayStyle
-                _AudioUtil.PlayAutoModuleSelect(_AudioPath)
+                Return _AudioUtil.PlayAutoModuleSelect(_AudioPath)
             End If
+            Return True
         Catch ex As Exception
-
+            ' The callers show the error with the file name.
+            Throw ex
         End Try
 
     End Function
