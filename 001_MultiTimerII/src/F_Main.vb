@@ -582,7 +582,7 @@ Public Class F_Main
             Call AdjustTimerValue()
             Call nudTimer_LostFocus(sender, e)
         Catch ex As Exception
-
+            MessageBox.Show("システムエラーです" & ControlChars.CrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -758,6 +758,7 @@ Public Class F_Main
         dl.StartPosition = FormStartPosition.CenterParent
         dl.PName = txtName.Text
         dl.ShowDialog(Me)
+        dl.Dispose()
         ' Reload after the dialog so alarm changes apply to the next timeout.
         Call LoadAlarm()
 
@@ -792,7 +793,7 @@ Public Class F_Main
         '重複チェック
 
         '既存（自分部分以外）にあり、かつイレギュラーである場合か否か
-        Dim queryCondition As String = "Name LIKE '" & txtName.Text.Trim.Replace("'", "''") & "' AND NOT " & _
+        Dim queryCondition As String = "Name = '" & txtName.Text.Trim.Replace("'", "''") & "' AND NOT " & _
                                             "(ID='" & _id & "')"
 
         Try
@@ -835,7 +836,7 @@ Public Class F_Main
 
 
         Catch ex As Exception
-
+            MessageBox.Show("システムエラーです" & ControlChars.CrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -862,7 +863,7 @@ Public Class F_Main
             Call AdjustTimerValue()
             Call nudTimer_LostFocus(nudTimer, e)
         Catch ex As Exception
-
+            MessageBox.Show("システムエラーです" & ControlChars.CrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -1419,6 +1420,9 @@ Public Class F_Main
             ' Set the close flag before Join so CountDown leaves its loop. Join waits at most 1000
             ' ms, then state is saved whether or not the thread has ended.
             IsThreadClose = True
+            ' No thread: the load failed (E0) before SetTimer, and the form holds no timer to save
+            ' over the row.
+            If _TimerThread Is Nothing Then Exit Sub
             _TimerThread.Join(1000)
             ' Mono leaves the focus in nudTimer when its panel hides for counting; its LostFocus when
             ' the window is destroyed would then write the box's value over the remainder saved here.
