@@ -369,8 +369,9 @@ Public Class DL_CopyProgress
                 ' still saved, with processid 0.
                 If (pDLCopyTimer.cbxAllStart.Checked Or pDLCopyTimer.nudMakeNum.Value = 1) And runTimerNum < 250 Then
 
-                    ' The start time is quoted because its text form holds a space.
-                    tmpCmdStr = mn.ID + " " + mn.Name + " " + CStr(mn.Unit) + " " + CStr(mn.TimerValue) + " " + "" + _
+                    ' The name and the start time are quoted because their text may hold a space;
+                    ' a quote in the name is escaped.
+                    tmpCmdStr = mn.ID + " " + Chr(34) + mn.Name.Replace(Chr(34), "\" + Chr(34)) + Chr(34) + " " + CStr(mn.Unit) + " " + CStr(mn.TimerValue) + " " + "" + _
                             Chr(34) + CStr(mn.StartTime) + Chr(34) + " " + mn.xlocation.ToString() + " " + mn.ylocation.ToString()
 
                     Dim p As System.Diagnostics.Process = Nothing

@@ -629,12 +629,12 @@ Public Class F_Main
                                 p.Kill()
                             Next
 
-                            ' The timer process takes its arguments in this order: ID, name, unit,
-                            ' value, quoted start time, x, y. The start time is quoted because its
-                            ' text contains a space. btnAllStart builds the same layout from the
-                            ' grid cells.
+                            ' The timer process takes its arguments in this order: ID, quoted name,
+                            ' unit, value, quoted start time, x, y. The name and start time are
+                            ' quoted because their text may contain a space (a quote in the name is
+                            ' escaped). btnAllStart builds the same layout from the grid cells.
                             strAppName = key _
-                                & " " & rows(0).Name _
+                                & " """ & rows(0).Name.Replace("""", "\""") & """" _
                                 & " " & rows(0).Unit _
                                 & " " & rows(0).TimerValue _
                                 & " """ & rows(0).StartTime & """ " _
@@ -657,7 +657,7 @@ Public Class F_Main
                                     _dataAdapter.Update(_dataTable)
 
                                     strAppName = key _
-                                        & " " & rows(0).Name _
+                                        & " """ & rows(0).Name.Replace("""", "\""") & """" _
                                         & " " & rows(0).Unit _
                                         & " " & rows(0).TimerValue _
                                         & " """ & rows(0).StartTime & """ " _
@@ -959,7 +959,7 @@ Public Class F_Main
                 ' button, 12 appoint. Unit (4) is placed before value (3) to match the argument
                 ' order used in the row-level start.
                 strAppName = C_StringConverter.Null2Space(dgrow.Cells(1).Value) _
-                            & " " & C_StringConverter.Null2Space(dgrow.Cells(2).Value) _
+                            & " """ & C_StringConverter.Null2Space(dgrow.Cells(2).Value).Replace("""", "\""") & """" _
                             & " " & C_ValueConverter.Null2Int0(dgrow.Cells(4).Value) _
                             & " " & C_ValueConverter.Null2Lng0(dgrow.Cells(3).Value) _
                             & " """ & C_StringConverter.Null2Space(dgrow.Cells(5).Value) & """ " _

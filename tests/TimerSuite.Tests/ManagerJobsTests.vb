@@ -619,9 +619,9 @@ Public Class ManagerJobsTests
         Assert.Equal(1, Directory.GetDirectories("/proc").Count(Function(d) Cmdline(d).Contains("MultiTimer-II.exe 001 実起動")))
     End Sub
 
-    Private Shared Function Cmdline(ByVal procDir As String) As String
+    Private Shared Function Cmdline(ByVal procDir As String, Optional ByVal sep As String = " ") As String
         Try
-            Return File.ReadAllText(procDir & "/cmdline").Replace(ChrW(0), " ")
+            Return File.ReadAllText(procDir & "/cmdline").Replace(ChrW(0), sep)
         Catch ex As Exception
             Return ""
         End Try
@@ -957,15 +957,17 @@ Public Class ManagerJobsTests
                            If TypeOf f Is Mgr.DL_CopyTimer Then
                                Ctl(Of NumericUpDown)(f, "nudMakeNum").Value = 3
                                Ctl(Of NumericUpDown)(f, "nudTimer").Value = 5
-                               Ctl(Of TextBox)(f, "txtFirstName").Text = "実タイマ"
+                               Ctl(Of TextBox)(f, "txtFirstName").Text = "Tom's タイマ"
                                Ctl(Of CheckBox)(f, "cbxOnly1").Checked = False
                                Ctl(Of CheckBox)(f, "cbxAllStart").Checked = True
                                Click(f, "OK_Button")
                            End If
                        End Sub
         _ui.Ui(Sub(f) Click(f, "btnRunTimer"))
-        Dim names As String() = {"実タイマ_001", "実タイマ_002", "実タイマ_003"}
+        Dim names As String() = {"Tom's タイマ_001", "Tom's タイマ_002", "Tom's タイマ_003"}
         Assert.True(WaitFor(Function() names.All(AddressOf Found), 30), "timer windows missing")
+        ' The name is one argument, after the ID.
+        Assert.True(Directory.GetDirectories("/proc").Any(Function(d) Cmdline(d, "|").Contains("MultiTimer-II.exe|000|Tom's タイマ_001|1|5|")))
         _ui.Ui(Sub(f)
                    Ctl(Of RadioButton)(f, "rdoAllStSp").Checked = True
                    Click(f, "btnStop")
