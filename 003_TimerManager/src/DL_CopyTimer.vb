@@ -224,7 +224,7 @@ Public Class DL_CopyTimer
         Me.TimerNum = CInt(Me.nudMakeNum.Value)
 
         ' Countdown keeps the chosen unit. Both keep-time modes always return seconds, e.g. 2
-        ' hours becomes 7200 with SEC.
+        ' hours becomes 7200 with SEC; hours are capped at 235929599 seconds as on leaving the box.
         If Me.rdoCountDown.Checked = True Then
             Me.TimerMode = DL_CopyTimer.TIMER_MODE.NORMAL_DOWN
 
@@ -241,7 +241,7 @@ Public Class DL_CopyTimer
             Me.TimerMode = DL_CopyTimer.TIMER_MODE.KEEPTIME
             Me.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
             If Me.rdoH.Checked Then
-                Me.TimerValue = CLng(Me.nudTimer.Value * 3600)
+                Me.TimerValue = CLng(Math.Min(Me.nudTimer.Value * 3600, 235929599))
             ElseIf Me.rdoM.Checked Then
                 Me.TimerValue = CLng(Me.nudTimer.Value * 60)
             Else
@@ -252,7 +252,7 @@ Public Class DL_CopyTimer
             Me.TimerMode = DL_CopyTimer.TIMER_MODE.KEEPTIMEWITHPAUSE
             Me.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
             If Me.rdoH.Checked Then
-                Me.TimerValue = CLng(Me.nudTimer.Value * 3600)
+                Me.TimerValue = CLng(Math.Min(Me.nudTimer.Value * 3600, 235929599))
             ElseIf Me.rdoM.Checked Then
                 Me.TimerValue = CLng(Me.nudTimer.Value * 60)
             Else

@@ -495,6 +495,23 @@ Public Class ManagerJobsTests
         Assert.Equal("お茶_001,お茶_002,お茶_003", Names())
     End Sub
 
+    ' 持ち時間 chosen after 65536 時間 was entered (the box not left again): saved at the seconds ceiling.
+    <Fact>
+    Public Sub T3_KeepTimeFromHourCap_SavedAtSecondsCeiling()
+        _ui = New Session()
+        _ui.OnDialog = Sub(f)
+                           If TypeOf f Is Mgr.DL_CopyTimer Then
+                               Ctl(Of NumericUpDown)(f, "nudMakeNum").Value = 2
+                               Ctl(Of RadioButton)(f, "rdoH").Checked = True
+                               Ctl(Of NumericUpDown)(f, "nudTimer").Value = 65536
+                               Ctl(Of RadioButton)(f, "rdoKeepTime").Checked = True
+                               Click(f, "OK_Button")
+                           End If
+                       End Sub
+        _ui.Ui(Sub(f) Click(f, "btnRunTimer"))
+        Assert.Equal("235929599,235929599", String.Join(",", From r As DataRow In Query("SELECT TimerValue FROM Main").Rows Select CStr(r(0))))
+    End Sub
+
     <Fact>
     Public Sub Caps999_AndIdGapSearch()
         AddTimer(0, "t000")
