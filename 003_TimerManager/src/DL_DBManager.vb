@@ -40,8 +40,6 @@ Public Class DL_DBManager
     ''' persists them.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Me.DialogResult = Windows.Forms.DialogResult.OK
-
         Dim strMessage As String = ""
         Dim strAutoBack As String = "しない"
         If Me.cbxIsAutoBackUp.Checked Then
@@ -59,6 +57,7 @@ Public Class DL_DBManager
             fm.lblMessage.Text = "保存しました"
             fm.ShowDialog(Me)
 
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
 

@@ -162,12 +162,13 @@ Public Class ManagerJobsTests
     End Function
 
     ' The manager started as M_Main.Main starts it, on a UI thread of its own. A timer there answers
-    ' each message box Yes (or OK) and hands every other new window once to OnDialog; the test thread
+    ' each message box Answer (or OK) and hands every other new window once to OnDialog; the test thread
     ' acts on the form through Ui.
     Private NotInheritable Class Session
         Public Main As Mgr.F_Main
         Public Ended As Boolean
         Public ReadOnly Boxes As New List(Of String)
+        Public Answer As String = "Yes"
         Public OnDialog As Action(Of Form) = Sub(f)
                                                End Sub
         Private ReadOnly _seen As New HashSet(Of Form)
@@ -199,7 +200,7 @@ Public Class ManagerJobsTests
                 If TypeOf f Is Mgr.F_Main Then
                     If Main Is Nothing AndAlso CType(Member(f, "bgwAudit"), ComponentModel.BackgroundWorker).IsBusy Then Main = CType(f, Mgr.F_Main)
                 ElseIf f.GetType().Name.Contains("MessageBox") Then
-                    Dim b As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(c) c.Text = "Yes" OrElse c.Text = "OK")
+                    Dim b As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(c) c.Text = Answer OrElse c.Text = "OK")
                     If b Is Nothing OrElse Not _seen.Add(f) Then Continue For
                     SyncLock Boxes
                         Boxes.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", AnyMember).GetValue(f)))
@@ -865,6 +866,21 @@ Public Class ManagerJobsTests
         _ui.Ui(Sub(f) Click(f, "btnDBManager"))
         Assert.Contains("バックアップ元(旧DB)からデータをインポートします。", _ui.BoxText())
         Assert.Equal("000 保存済み,001 旧タイマ", String.Join(",", From r As DataRow In Query("SELECT ID, Name FROM Main ORDER BY ID").Rows Select r(0) & " " & r(1)))
+
+        ' 設定保存 answered No: the dialog stays open, nothing saved.
+        Dim keptOpen As Boolean = False
+        act = Sub(f)
+                  _ui.Answer = "No"
+                  Click(f, "OK_Button")
+                  _ui.Answer = "Yes"
+                  f.BeginInvoke(New MethodInvoker(Sub()
+                                                      keptOpen = f.Visible
+                                                      If keptOpen Then Click(f, "Cancel_Button")
+                                                  End Sub))
+              End Sub
+        _ui.Ui(Sub(f) Click(f, "btnDBManager"))
+        Assert.True(keptOpen)
+        Assert.Equal("", CStr(Settings("BackupPathString")))
 
         ' Folder and auto-backup saved; path copied; folder shown by Explorer; the permission change
         ' reports its failure (no file access control under Mono).
