@@ -13,6 +13,11 @@ Module M_Main
             '互換を取るためfalseにすべき　　　　　　　　　　　　　2007/11/19
             Application.SetCompatibleTextRenderingDefault(False)
 
+            ' readme.txt, Data\DB_Timer.sdf and MultiTimer-II.exe are found from the current
+            ' directory: it is set to the folder of the database's |DataDirectory| (the program's
+            ' folder), whatever folder the program was started from.
+            IO.Directory.SetCurrentDirectory(If(TryCast(AppDomain.CurrentDomain.GetData("DataDirectory"), String), AppDomain.CurrentDomain.BaseDirectory))
+
             ' Cancel on the readme, or any error while reading it, exits before the main window is
             ' built.
             If Not OpenSplash() Then
@@ -43,8 +48,8 @@ Module M_Main
 
     Private Function OpenSplash() As Boolean
         Try
-            ' readme.txt is resolved against the current directory; if it is missing, the Catch
-            ' shows an error and startup stops.
+            ' readme.txt is resolved against the current directory (the program's folder); if it is
+            ' missing, the Catch shows an error and startup stops.
             If My.Settings.IsShowReadme Then
                 Dim frm As New DL_Readme
                 'ファイルオープン

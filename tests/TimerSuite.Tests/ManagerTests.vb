@@ -127,6 +127,21 @@ Public Class ManagerTests
         Assert.Equal(1, readmes)
     End Sub
 
+    ' Started from another folder (e.g. a shortcut with another working folder): the readme is found.
+    <Fact>
+    Public Sub Start_FromAnotherFolder_ReadmeShown()
+        CType(GetType(Mgr.F_Main).Assembly.GetType("TimerManager.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)("IsShowReadme") = True
+        Environment.CurrentDirectory = Path.GetTempPath()
+        Dim readme As String = Nothing
+        Assert.Empty(RunMain(Sub(f)
+                                 If TypeOf f Is Mgr.DL_Readme Then
+                                     readme = Ctl(f, "txtReadme").Text
+                                     CType(Ctl(f, "Cancel_Button"), Button).PerformClick()
+                                 End If
+                             End Sub))
+        Assert.Contains("①TimerManager", readme)
+    End Sub
+
     <Fact>
     Public Sub MainTableAdapter_RoundTrip()
         Dim keep As Date = SqlDateTime.MinValue.Value       '持ち時間の未起動（1753年）
