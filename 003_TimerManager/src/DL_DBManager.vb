@@ -167,14 +167,14 @@ Public Class DL_DBManager
                     If MessageBox.Show("バックアップ元(旧DB)からデータをインポートします。" + vbCrLf + _
                                        "タイマ名が重複するものはインポートしません。" + vbCrLf + _
                                        "インポートしますか？", "処理確認", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                        ImportData(OlddbClass, newdbClass)
+                        If Not ImportData(OlddbClass, newdbClass) Then Exit Sub
                     Else
                         Exit Sub
                     End If
                 End If
 
-                ' The dialog closes after a copy or an import. Answering No exits early, so the
-                ' dialog stays open.
+                ' The dialog closes after a copy or an import. Answering No, or a failed import,
+                ' exits early, so the dialog stays open.
                 Me.Cancel_Button_Click(sender, e)
             Else
                 MessageBox.Show("バックアップ元にDBファイルがありません。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -304,7 +304,9 @@ Public Class DL_DBManager
                 MessageBox.Show("バックアップデータが空か、破損しています。" + vbCrLf + _
                                 "リストアを中止します。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
+            Return True
         Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
 

@@ -858,13 +858,16 @@ Public Class ManagerJobsTests
         Dim old As String = "Data Source=" & Path.Combine(backup, "DB_Timer.sdf")
         ExecIn(old, "DELETE FROM System")
         ExecIn(old, "INSERT INTO Main (ID, IsUse, Name, Unit, TimerValue, StartTime, processid, xlocation, ylocation) VALUES ('005', 'False', @p0, 2, 30, @p1, 0, 1, 2)", "旧タイマ", Now)
+        ExecIn(old, "INSERT INTO Main (ID, IsUse, Name, Unit, TimerValue, StartTime, processid, xlocation, ylocation) VALUES ('006', 'False', @p0, 2, 30, @p1, 0, NULL, 2)", "位置なし", Now)
         act = Sub(f)
                   Ctl(Of TextBox)(f, "txtPath").Text = backup
                   Click(f, "btnRestore")
+                  If f.Visible Then Click(f, "Cancel_Button")
               End Sub
         _ui.Boxes.Clear()
         _ui.Ui(Sub(f) Click(f, "btnDBManager"))
         Assert.Contains("バックアップ元(旧DB)からデータをインポートします。", _ui.BoxText())
+        Assert.Contains("エラー: システムエラー", _ui.BoxText())            'the row that fails is reported
         Assert.Equal("000 保存済み,001 旧タイマ", String.Join(",", From r As DataRow In Query("SELECT ID, Name FROM Main ORDER BY ID").Rows Select r(0) & " " & r(1)))
 
         ' 設定保存 answered No: the dialog stays open, nothing saved.
