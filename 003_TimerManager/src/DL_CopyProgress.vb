@@ -408,6 +408,7 @@ Public Class DL_CopyProgress
                         End If
 
                     Next
+                    If p IsNot Nothing Then p.Dispose()
 
                 End If
 
@@ -532,7 +533,7 @@ Public Class DL_CopyProgress
     End Function
 
     ''' <summary>
-    ''' Errors are swallowed, which leaves the table empty.
+    ''' Errors are thrown on to Load, which reports them and does not start the worker.
     ''' </summary>
     Private Sub SetTableFill()
         Try
@@ -548,7 +549,7 @@ Public Class DL_CopyProgress
                 _dataTable.AcceptChanges()
             End If
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub

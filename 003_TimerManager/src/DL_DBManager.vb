@@ -69,8 +69,7 @@ Public Class DL_DBManager
     End Sub
 
     ''' <summary>
-    ''' On a cancelled dialog, txtPath receives the preselected path because the result is not
-    ''' checked.
+    ''' On a cancelled dialog, txtPath keeps what it holds.
     ''' </summary>
     Private Sub btnOpenDlg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenDlg.Click
         fldDlg.Description = "保存先のフォルダ選択"
@@ -84,9 +83,9 @@ Public Class DL_DBManager
             fldDlg.SelectedPath = Path.GetPathRoot(Directory.GetCurrentDirectory)
         End If
         fldDlg.ShowNewFolderButton = True
-        fldDlg.ShowDialog()
-
-        txtPath.Text = fldDlg.SelectedPath
+        If fldDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtPath.Text = fldDlg.SelectedPath
+        End If
     End Sub
 
     Private Sub btnBackUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackUp.Click

@@ -389,6 +389,7 @@ Public Class F_Main
                 MessageBox.Show(msg, "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
                 Application.ExitThread()
+                Exit Sub
 
             End If
 
@@ -1159,9 +1160,8 @@ Public Class F_Main
 
                 '   タイマを全てDBから削除する
                 _dbc.DoBeginTransactionAuto("Main", TcDbClassLite.FILETYPE.SQLCE)
-                _dbc.UpdateDataAuto("DELETE FROM Main", TcDbClassLite.FILETYPE.SQLCE)
-
-                If _dbc.UpdateDataAuto("DELETE FROM Media", TcDbClassLite.FILETYPE.SQLCE) < 0 Then
+                If _dbc.UpdateDataAuto("DELETE FROM Main", TcDbClassLite.FILETYPE.SQLCE) < 0 OrElse _
+                    _dbc.UpdateDataAuto("DELETE FROM Media", TcDbClassLite.FILETYPE.SQLCE) < 0 Then
                     _dbc.DoEndTransactionAuto(False, TcDbClassLite.FILETYPE.SQLCE)
 
                 Else
@@ -1788,7 +1788,7 @@ Public Class F_Main
             Dim cnt As Integer = 0
             ' Checks the grid row for every stored ID. IDs that no longer have a row are dropped,
             ' and cnt tracks the list position of the current entry.
-            For Each str As String In _dgAppointIdList      '検索対象リスト
+            For Each str As String In _dgAppointIdList.ToArray()      '検索対象リスト
                 Dim nret As Boolean = True
                 For Each dgrow As DataGridViewRow In dgList.Rows      'ソートが完了したDG一覧（1回目実行時、スクロール前ID未設定：でもスクロールはすぐ反映）
                     If str = C_StringConverter.Null2Space(dgrow.Cells(1).Value) Then
