@@ -159,7 +159,7 @@ Public Class DL_CopyTimer
     ''' are wrapped in [ ] so they match as plain characters. A quote is doubled because the value
     ''' sits inside '...'.
     ''' </summary>
-    Private Function EscapeFilterValue(ByVal value As String) As String
+    Friend Function EscapeFilterValue(ByVal value As String) As String
         Dim sb As New System.Text.StringBuilder
         For Each ch As Char In value
             Select Case ch

@@ -794,7 +794,7 @@ Public Class F_Main
                         Else
                             '以下、同名タイマーの容認チェック
 
-                            Dim jfind As String = "Name LIKE '" & _dlgCopyTimer.TimerName.Replace("'", "''") & "_%'"
+                            Dim jfind As String = "Name LIKE '" & _dlgCopyTimer.EscapeFilterValue(_dlgCopyTimer.TimerName) & "_%'"
                             Dim monadds As DataRow() = Nothing
                             Dim msg As String = ""
 

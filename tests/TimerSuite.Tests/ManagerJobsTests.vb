@@ -1014,12 +1014,12 @@ Public Class ManagerJobsTests
     End Sub
 
     ' Real timer processes: one counting at the last exit is started again with the manager; すぐ起動
-    ' adds one without the dialog and starts it.
+    ' adds one without the dialog and starts it, and copies one (a % in its name is no wildcard) likewise.
     <Fact>
     Public Sub Real_RunningTimerRestartedAtStart_StartNowSkipsDialog()
-        AddTimer(0, "再開", isUse:=True)
+        AddTimer(0, "再開50%", isUse:=True)
         _ui = New Session()
-        Assert.True(WaitFor(Function() Found("再開"), 30), "not restarted")
+        Assert.True(WaitFor(Function() Found("再開50%"), 30), "not restarted")
         Dim dialogs As Integer = 0
         _ui.OnDialog = Sub(f)
                            If TypeOf f Is Mgr.DL_CopyTimer Then dialogs += 1
@@ -1031,6 +1031,8 @@ Public Class ManagerJobsTests
         Dim added As String = Names().Split(","c)(1)
         Assert.StartsWith("新規タイマ", added)
         Assert.True(WaitFor(Function() Found(added), 30), "the new timer did not start")
+        _ui.ClickCell("CopyTimer", 0)
+        Assert.Equal(3, Names().Split(","c).Length)
         Assert.Equal(0, dialogs)
         Assert.Equal("", _ui.BoxText())
     End Sub
