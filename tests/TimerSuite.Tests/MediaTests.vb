@@ -248,17 +248,7 @@ Public Class MediaTests
         Dim a As New C_AudioTool() With {.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE}
         Dim f = Path.Combine(_dir, "tone.mp3")
         Run("sox", "-n -r 44100 -c 1 """ & f & """ synth 2 sine 440")
-        AlsaSink.Clear()
-        Assert.True(a.PlayAutoModuleSelect(f))
-        Assert.True(WaitFor(Function() AlsaSink.Bytes > 2 * 44100), "the MP3 did not play")
-    End Sub
-
-    <Fact>
-    Public Sub AudioTool_FileThePlayerCannotOpenDoesNotHoldUpTheNext()
-        Dim a As New C_AudioTool() With {.PlayStyle = C_AudioTool.PLAY_STYLE.BGMatONCE}
-        Dim f = Path.Combine(_dir, "tone.mp3")
-        Run("sox", "-n -r 44100 -c 1 """ & f & """ synth 2 sine 440")
-        ' An empty path box played first (the alarm dialog's test button), then a file.
+        ' An empty path box played first (the alarm dialog's test button) does not hold up the file.
         Assert.True(a.PlayAutoModuleSelect(""))
         Thread.Sleep(1000)
         AlsaSink.Clear()
