@@ -51,7 +51,6 @@ Public Class C_AudioTool
             Catch ex As Exception
                 ' When My.Computer.Audio.Play throws for this file, playback falls back to a
                 ' Windows Media Player worker thread.
-                Dim tmp = ex
 
 
                 '' 再生は
@@ -92,7 +91,6 @@ Public Class C_AudioTool
 
             Return True
         Catch ex3 As Exception
-            Dim tmp = ex3
             If _bgThread IsNot Nothing Then
                 If _bgThread.IsAlive Then
                     _bgThread.Abort()
@@ -116,7 +114,6 @@ Public Class C_AudioTool
             ' on its next one-second tick and stops the player.
             _IsPlayStop = True
         Catch ex As Exception
-            Dim tmp = ex
 
         End Try
     End Sub
@@ -175,7 +172,6 @@ Public Class C_AudioTool
             Loop
 
         Catch ex As Exception
-            Dim tmp = ex
         Finally
             ' The player is released (a COM object on Windows; the stand-in is none) and its reference
             ' cleared when the worker ends, whether normally or by exception.

@@ -215,7 +215,6 @@ Public Class C_VoiceMessage
 
         Catch ex As Exception
             ' All errors are swallowed; the caller gets no result from Voice.
-            Dim tmp = ex
         Finally
             If sc IsNot Nothing Then sc.Dispose()
         End Try
@@ -296,7 +295,6 @@ Public Class C_VoiceMessage
             Return True
 
         Catch ex As Exception
-            Dim tmp = ex
             Return False
         Finally
             If sc IsNot Nothing Then sc.Dispose()
@@ -325,7 +323,6 @@ Public Class C_VoiceMessage
                 Return True
             End If
         Catch ex As Exception
-            Dim tmp = ex
             Return False
         End Try
     End Function
@@ -349,7 +346,6 @@ Public Class C_VoiceMessage
             ExportWordDB()
             Return True
         Catch ex As Exception
-            Dim tmp = ex
             Return False
         End Try
     End Function
@@ -363,7 +359,6 @@ Public Class C_VoiceMessage
         Try
             Return True
         Catch ex As Exception
-            Dim tmp = ex
             Return False
         End Try
     End Function
@@ -391,7 +386,6 @@ Public Class C_VoiceMessage
                 ExportWordDB()
             End If
         Catch ex As Exception
-            Dim tmp = ex
         End Try
     End Sub
 
@@ -407,7 +401,6 @@ Public Class C_VoiceMessage
             Next
             File.WriteAllText(fname, Items, en)
         Catch ex As Exception
-            Dim tmp = ex
         End Try
     End Sub
 
@@ -427,7 +420,6 @@ Public Class C_VoiceMessage
             Next
             Return outMsg
         Catch ex As Exception
-            Dim tmp = ex
             Return inMsg
         End Try
     End Function
@@ -475,7 +467,6 @@ Public Class C_VoiceMessage
             End If
             Return outMsg
         Catch ex As Exception
-            Dim tmp = ex
             ' On error the original text, markers included, is returned; entries already added
             ' stay in the hash.
             Return inMsg

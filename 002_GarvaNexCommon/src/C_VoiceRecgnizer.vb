@@ -88,18 +88,18 @@ Public Class C_VoiceRecgnizer
         ' One event slot per semantic property of the phrase; with zero properties the loop is
         ' skipped but RuleName is still read.
         Dim Count As Integer = Result.PhraseInfo.Properties.Count
-        Dim ex = New C_SpeechEventArgs(Count)
+        Dim args = New C_SpeechEventArgs(Count)
 
         ' Reads the first child of the matched rule, so the rule needs at least one child.
-        ex.RuleName = Result.PhraseInfo.Rule.Children.Item(0).Name
+        args.RuleName = Result.PhraseInfo.Rule.Children.Item(0).Name
         For i = 0 To Count - 1
             '形態要素のvalue.item(1)を取り出す -> PropertyのValue Propertyのvalue(列挙体)
-            ex.values(i) = CInt(Result.PhraseInfo.Properties.Item(i).Value)
-            ex.ItemName(i) = CStr(Result.PhraseInfo.Properties.Item(i).Name)
+            args.values(i) = CInt(Result.PhraseInfo.Properties.Item(i).Value)
+            args.ItemName(i) = Result.PhraseInfo.Properties.Item(i).Name
             '開始から1語まで取り出す        'スペースの入れ方でも処理が変わる
-            ex.Words(i) = CStr(Result.PhraseInfo.GetText(i, 1, True))
+            args.Words(i) = Result.PhraseInfo.GetText(i, 1, True)
         Next i
 
-        RaiseEvent Recognition(Me, ex)
+        RaiseEvent Recognition(Me, args)
     End Sub
 End Class

@@ -60,8 +60,6 @@ Public Class C_Date
     Public Function GetGengoAndYear(ByVal day As Date, _
                                     Optional ByVal isZeroFix As Boolean = True) As String
 
-        Dim date1 As Date = day
-
         ' JapaneseCalendar only covers dates from the Meiji era onward, and GetEra and GetYear
         ' throw for earlier dates.
         Dim j As JapaneseCalendar = New JapaneseCalendar()
@@ -76,11 +74,11 @@ Public Class C_Date
 
                 ' Example: 1979 gives era 3, which is index 2, "昭和", and year 54, so the
                 ' result is "昭和54". Setting "00" pads 1990 to "平成02", while false gives "平成2".
-                Return _GengoList(j.GetEra(date1) - 1) & j.GetYear(date1).ToString("00")
+                Return _GengoList(j.GetEra(day) - 1) & j.GetYear(day).ToString("00")
 
             Else
 
-                Return _GengoList(j.GetEra(date1) - 1) & j.GetYear(date1).ToString()
+                Return _GengoList(j.GetEra(day) - 1) & j.GetYear(day).ToString()
 
             End If
 
@@ -286,8 +284,6 @@ Public Class C_Date
     Public Shared Function ConvertTimeFormat2Second(ByVal strTimeFormat As String) As Long
 
         Try
-
-            Dim lngSecond As Long = 0
 
             ' Only the ASCII colon separates the parts. Text written with a full-width colon
             ' stays one part and returns -1.
