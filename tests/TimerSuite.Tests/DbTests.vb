@@ -1,4 +1,4 @@
-' Tests of the timer database (L13): TcDbClassLite over the SQL Server Compact stand-in, on a
+' Tests of the timer database: TcDbClassLite over the SQL Server Compact stand-in, on a
 ' temporary copy of the database the build made, with the programs' own SQL shapes.
 Imports System.Data.SqlTypes
 Imports System.IO

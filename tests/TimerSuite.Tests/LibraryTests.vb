@@ -1,4 +1,5 @@
-' Tests of the GarvaNex.Common library's jobs L1-L8 and the rules they rest on.
+' Tests of the GarvaNex.Common library's jobs (byte lengths, eras and dates, rounding, random values, sorting,
+' free keys, value conversion, combo items) and the rules they rest on.
 Imports GarvaNex.Common
 
 Public Class LibraryTests

@@ -1,5 +1,5 @@
-' Tests of the library's media jobs: voice output (L9), audio playback (L10), voice recognition (L11)
-' and the grammar file editor form (L12). Sound goes to AlsaSink, ALSA's file plugin standing in for a sound card.
+' Tests of the library's media jobs: voice output, audio playback, voice recognition
+' and the grammar file editor form. Sound goes to AlsaSink, ALSA's file plugin standing in for a sound card.
 Imports System.IO
 Imports System.Reflection
 Imports System.Text
@@ -8,7 +8,7 @@ Imports GarvaNex.Common
 
 ''' <summary>
 ''' ALSA's default device for this test process and its children (ALSA_CONFIG_PATH): the file plugin
-''' over the null device, as PLAN.md describes, writing what is played into a file that each opening
+''' over the null device, writing what is played into a file that each opening
 ''' of the device truncates. Nothing paces it, so a sound is written as fast as it is produced, except
 ''' its last half second (the device's buffer), which Mono leaves there until it closes the device. (A FIFO
 ''' read at playing speed would pace it, but the plugin aborts the process when one of Mono's signals
@@ -89,7 +89,7 @@ Public Class MediaTests
         Return f
     End Function
 
-    ' ---- L9 voice output ----
+    ' ---- voice output ----
 
     ''' <summary>The library's VoiceWord.txt, beside its program (My.Application.Info.DirectoryPath).</summary>
     Private Shared ReadOnly Property WordFile As String
@@ -210,7 +210,7 @@ Public Class MediaTests
         Assert.Equal(0L, AlsaSink.Bytes)
     End Sub
 
-    ' ---- L10 audio playback ----
+    ' ---- audio playback ----
 
     <Fact>
     Public Sub AudioTool_PlaysOnce()
@@ -263,7 +263,7 @@ Public Class MediaTests
         Thread.Sleep(1500)
     End Sub
 
-    ' ---- L11 voice recognition ----
+    ' ---- voice recognition ----
 
     Private Const Grammar As String =
         "<GRAMMAR LANGID=""411"">" &
@@ -337,7 +337,7 @@ Public Class MediaTests
         Assert.Empty(heard)
     End Sub
 
-    ' ---- L12 grammar file editor ----
+    ' ---- grammar file editor ----
 
     <Fact>
     Public Sub GrammarBuilder_SelectButtonPutsChosenPathInTextBox()

@@ -1,4 +1,4 @@
-' Tests of window messages (L14, C_ProcMessage over the user32 stand-in): FindWindow by title and WM_COPYDATA.
+' Tests of window messages (C_ProcMessage over the user32 stand-in): FindWindow by title and WM_COPYDATA.
 Imports GarvaNex.Common
 
 Public Class ProcMessageTests
