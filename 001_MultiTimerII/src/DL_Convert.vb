@@ -100,18 +100,18 @@ Public Class DL_Convert
 
     Private Sub DL_Convert_Load(sender As Object, e As EventArgs) Handles Me.Load
         _IsLoading = True
-        nudTimerValue.Maximum = 235929599       '秒単位の最大(65535時間59分59秒)
-        nudDay.Maximum = 2730                   '日の最大(現在2730日)
+        nudTimerValue.Maximum = SEC_MAX         '秒単位の最大(65535時間59分59秒)
+        nudDay.Maximum = DAY_MAX                '日の最大(現在2730日)
         ' 65536 is allowed only in the hour unit; rdo_CheckedChanged lowers it to 65535 for the
         ' minute and second units.
-        nudH.Maximum = 65536                    '最大時間のデフォルト(補正動作有)
+        nudH.Maximum = HOUR_MAX                 '最大時間のデフォルト(補正動作有)
         nudM.Maximum = 59
         nudS.Maximum = 59
         rdoEqualAfter.Checked = True
 
         dtpTimeoutDay.MinDate = Now                         '今日から
         _BaseTime = Now
-        dtpTimeoutDay.MaxDate = DateAdd(DateInterval.Day, 2730, _BaseTime)   '2730日先まで
+        dtpTimeoutDay.MaxDate = DateAdd(DateInterval.Day, DAY_MAX, _BaseTime)   '2730日先まで
 
         Me.MaximumSize = Me.Size        'MAXサイズをロードサイズに固定
         Select Case pTimeSpan
@@ -162,10 +162,10 @@ Public Class DL_Convert
             ' Folds days into hours, capped at the unit's hour maximum (65536, or 65535 in the minute
             ' and second units); 2730 days is 65520 hours. The folded hours are a count, so the
             ' limits SetDaydiff put on the hour input (the clock hour in 前) no longer apply.
-            nudH.Maximum = If(rdoH.Checked, 65536, 65535)
-            If (nudDay.Value * 24) + nudH.Value >= 65536 Then
+            nudH.Maximum = If(rdoH.Checked, HOUR_MAX, 65535)
+            If (nudDay.Value * 24) + nudH.Value >= HOUR_MAX Then
                 '時間が最大値を超える場合は、最大値にする。
-                nudDay.Value = 2730
+                nudDay.Value = DAY_MAX
                 nudH.Value = nudH.Maximum
             Else
                 nudH.Value = (nudDay.Value * 24) + nudH.Value
@@ -188,15 +188,15 @@ Public Class DL_Convert
         nudS.Value = 0
         ' The result is a count, to which the limits SetDaydiff put on the inputs (the clock time in
         ' 前, fewer hours for later days in 以降) do not apply.
-        nudH.Maximum = If(rdoH.Checked, 65536, 65535)
+        nudH.Maximum = If(rdoH.Checked, HOUR_MAX, 65535)
         nudM.Maximum = 59
         nudS.Maximum = 59
         pTotalTime = nudTimerValue.Value
 
         Select Case pTimeSpan
             Case TIMESPAN.HOUR
-                If pTotalTime > 65536 Then
-                    pTotalTime = 65536      '65536時間を超える場合は65536時間がMAX
+                If pTotalTime > HOUR_MAX Then
+                    pTotalTime = HOUR_MAX   '65536時間を超える場合は65536時間がMAX
                 End If
                 nudH.Value = pTotalTime
                 secValue = pTotalTime * 3600
@@ -251,7 +251,7 @@ Public Class DL_Convert
                 btnD2h_Click(sender, e)
                 Select Case pTimeSpan
                     Case TIMESPAN.HOUR
-                        If nudH.Value < 65536 Then
+                        If nudH.Value < HOUR_MAX Then
                             '初期状態（時は最大値に達してないため日→時変換の計算結果を使用）
                             If nudH.Value > 0 Then
                                 nudTimerValue.Value = nudH.Value
@@ -325,27 +325,27 @@ Public Class DL_Convert
     ''' </summary>
     Private Sub rdo_CheckedChanged(sender As Object, e As EventArgs) Handles rdoH.CheckedChanged, rdoM.CheckedChanged, rdoS.CheckedChanged
         If rdoH.Checked Then
-            nudH.Maximum = 65536
+            nudH.Maximum = HOUR_MAX
             pTimeSpan = TIMESPAN.HOUR
             lblUnit.Text = "時間"
-            If nudTimerValue.Value > 65536 Then
-                nudTimerValue.Value = 65536
+            If nudTimerValue.Value > HOUR_MAX Then
+                nudTimerValue.Value = HOUR_MAX
             End If
         ElseIf rdoM.Checked Then
             nudH.Maximum = 65535
             pTimeSpan = TIMESPAN.MIN
             lblUnit.Text = "分"
             ' The minute limit 3932159 = 65535 × 60 + 59.
-            If nudTimerValue.Value > 3932159 Then
-                nudTimerValue.Value = 3932159
+            If nudTimerValue.Value > MIN_MAX Then
+                nudTimerValue.Value = MIN_MAX
             End If
         Else
             nudH.Maximum = 65535
             pTimeSpan = TIMESPAN.SEC
             lblUnit.Text = "秒"
             ' The second limit 235929599 = 65535 × 3600 + 59 × 60 + 59.
-            If nudTimerValue.Value > 235929599 Then
-                nudTimerValue.Value = 235929599
+            If nudTimerValue.Value > SEC_MAX Then
+                nudTimerValue.Value = SEC_MAX
             End If
         End If
     End Sub
@@ -375,7 +375,7 @@ Public Class DL_Convert
             ' Load sets MinDate, which moves the date and raises this event.
             If _IsLoading = False Then SetDaydiff()
         Catch ex As Exception
-            MessageBox.Show("日付の指定が異常です。" + vbCrLf + "本日～" + DateAdd(DateInterval.Day, 2730, _BaseTime).ToString("yyyy年MM月dd日") + "までの日付を指定してください。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("日付の指定が異常です。" + vbCrLf + "本日～" + DateAdd(DateInterval.Day, DAY_MAX, _BaseTime).ToString("yyyy年MM月dd日") + "までの日付を指定してください。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
@@ -386,7 +386,7 @@ Public Class DL_Convert
             ' from running before the form is ready.
             If _IsLoading = False Then SetDaydiff()
         Catch ex As Exception
-            MessageBox.Show("本日～" + DateAdd(DateInterval.Day, 2730, _BaseTime).ToString("yyyy年MM月dd日") + "までの日付を指定してください。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("本日～" + DateAdd(DateInterval.Day, DAY_MAX, _BaseTime).ToString("yyyy年MM月dd日") + "までの日付を指定してください。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             dtpTimeoutDay.Focus()
         End Try
     End Sub
@@ -403,7 +403,7 @@ Public Class DL_Convert
             Dim baseDateTime As DateTime = _BaseTime
             If rdoBefore.Checked Then
                 Dim diffval As Long = DateDiff(DateInterval.Day, baseDateTime, dtpTimeoutDay.Value)
-                If diffval > 2730 Then
+                If diffval > DAY_MAX Then
                     Throw New Exception("指定可能日の最大日数を超えた")
                 End If
                 nudDay.Value = DateDiff(DateInterval.Day, baseDateTime, dtpTimeoutDay.Value)
@@ -415,14 +415,14 @@ Public Class DL_Convert
                 Dim diffval As Long = DateDiff(DateInterval.Day, baseDateTime, dtpTimeoutDay.Value)
                 ' The check includes the +1 added below, so nudDay never exceeds its maximum of
                 ' 2730.
-                If diffval + 1 > 2730 Then
+                If diffval + 1 > DAY_MAX Then
                     Throw New Exception("指定可能日の最大日数を超えた")
                 End If
                 nudDay.Value = DateDiff(DateInterval.Day, baseDateTime, dtpTimeoutDay.Value) + 1
                 If rdoH.Checked Then
                     ' This keeps days × 24 + hours at or below 65536; e.g. 10 days gives a maximum
                     ' of 65296 hours.
-                    nudH.Maximum = 65536 - (24 * nudDay.Value)
+                    nudH.Maximum = HOUR_MAX - (24 * nudDay.Value)
                 Else
                     nudH.Maximum = 65535
                 End If

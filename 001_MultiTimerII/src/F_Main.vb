@@ -351,10 +351,10 @@ Public Class F_Main
                             cbxPause.Checked = False
 
                             Select Case _Row.Unit
-                                Case 0
+                                Case INTERVTYPE.HOUR
                                     rdoH.Checked = True
                                     _IntervalType = INTERVTYPE.HOUR
-                                Case 1
+                                Case INTERVTYPE.MIN
                                     rdoM.Checked = True
                                     _IntervalType = INTERVTYPE.MIN
                                 Case Else
@@ -373,10 +373,10 @@ Public Class F_Main
                             cbxPause.Checked = True
 
                             Select Case _Row.Unit
-                                Case 0
+                                Case INTERVTYPE.HOUR
                                     rdoH.Checked = True
                                     _IntervalType = INTERVTYPE.HOUR
-                                Case 1
+                                Case INTERVTYPE.MIN
                                     rdoM.Checked = True
                                     _IntervalType = INTERVTYPE.MIN
                                 Case Else
@@ -396,21 +396,21 @@ Public Class F_Main
                             cbxPause.Checked = False
 
                             Select Case _Row.Unit
-                                Case 0
+                                Case INTERVTYPE.HOUR
                                     'タイマ値の設定
                                     rdoH.Checked = True
                                     _IntervalType = INTERVTYPE.HOUR
-                                    If nudTimer.Value * 3600 >= 235929599 Then
-                                        _IntervalValue = 235929599
+                                    If nudTimer.Value * 3600 >= SEC_MAX Then
+                                        _IntervalValue = SEC_MAX
                                     Else
                                         _IntervalValue = nudTimer.Value * 3600
                                     End If
-                                Case 1
+                                Case INTERVTYPE.MIN
                                     '分
                                     rdoM.Checked = True
                                     _IntervalType = INTERVTYPE.MIN
-                                    If nudTimer.Value * 60 >= 235929599 Then
-                                        _IntervalValue = 235929599
+                                    If nudTimer.Value * 60 >= SEC_MAX Then
+                                        _IntervalValue = SEC_MAX
                                     Else
                                         _IntervalValue = nudTimer.Value * 60
                                     End If
@@ -601,16 +601,16 @@ Public Class F_Main
                     If rdoH.Checked Then
                         rdoS.Checked = True
                         '1時間＝3600秒→65535時間59分59秒まで
-                        If nudTimer.Value * 3600 >= 235929599 Then
-                            nudTimer.Value = 235929599
+                        If nudTimer.Value * 3600 >= SEC_MAX Then
+                            nudTimer.Value = SEC_MAX
                         Else
                             nudTimer.Value = nudTimer.Value * 3600
                         End If
                     ElseIf rdoM.Checked Then
                         rdoS.Checked = True
                         '1分＝60秒→65535時間59分
-                        If nudTimer.Value * 60 >= 235929599 Then
-                            nudTimer.Value = 235929599
+                        If nudTimer.Value * 60 >= SEC_MAX Then
+                            nudTimer.Value = SEC_MAX
                         Else
                             nudTimer.Value = nudTimer.Value * 60
                         End If
@@ -1671,21 +1671,21 @@ Public Class F_Main
             _IntervalType = INTERVTYPE.HOUR
             ' The per-unit ceilings all equal 65535 h 59 m 59 s. Minutes: 65535×60 + 59 = 3932159.
             ' Seconds: 235929599. Hours allow 65536.
-            If nudTimer.Value > 65536 Then
+            If nudTimer.Value > HOUR_MAX Then
                 'UpperBoundCheck
-                nudTimer.Value = 65536
+                nudTimer.Value = HOUR_MAX
             End If
         ElseIf rdoM.Checked Then
             _IntervalType = INTERVTYPE.MIN
-            If nudTimer.Value > 3932159 Then
+            If nudTimer.Value > MIN_MAX Then
                 'UpperBoundCheck
-                nudTimer.Value = 3932159
+                nudTimer.Value = MIN_MAX
             End If
         ElseIf rdoS.Checked Then
             _IntervalType = INTERVTYPE.SEC
-            If nudTimer.Value > 235929599 Then
+            If nudTimer.Value > SEC_MAX Then
                 'UpperBoundCheck
-                nudTimer.Value = 235929599
+                nudTimer.Value = SEC_MAX
             End If
         End If
 
