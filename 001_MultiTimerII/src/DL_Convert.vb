@@ -135,7 +135,7 @@ Public Class DL_Convert
                 If pTotalTime > 0 Then
                     nudH.Value = pTotalTime \ 3600
                     ' Splits seconds, e.g. 3725 becomes 1 h 2 min 5 s.
-                    nudM.Value = CLng(pTotalTime - (CLng(nudH.Value) * 3600)) \ 60
+                    nudM.Value = (pTotalTime - (CLng(nudH.Value) * 3600)) \ 60
                     nudS.Value = CDec(pTotalTime) - (nudH.Value * 3600) - (nudM.Value * 60)
                 End If
                 secValue = pTotalTime  'タイムアウト秒に変換
@@ -220,7 +220,7 @@ Public Class DL_Convert
                         nudS.Value = 59
                     Else
                         nudH.Value = pTotalTime \ 3600
-                        nudM.Value = CLng(pTotalTime - (CLng(nudH.Value) * 3600)) \ 60
+                        nudM.Value = (pTotalTime - (CLng(nudH.Value) * 3600)) \ 60
                         nudS.Value = CDec(pTotalTime) - (nudH.Value * 3600) - (nudM.Value * 60)
                     End If
                 End If

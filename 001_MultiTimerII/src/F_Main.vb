@@ -124,15 +124,15 @@ Public Class F_Main
 #End Region
 
 #Region "定数"
-    ''' <summary>
-    ''' The numeric values of INTERVTYPE are what is stored in the Unit column: 0 hours, 1 minutes,
-    ''' 2 seconds.
-    ''' </summary>
     Public Enum STATUS
         IDLE
         PAUSE
         RUN
     End Enum
+    ''' <summary>
+    ''' The numeric values of INTERVTYPE are what is stored in the Unit column: 0 hours, 1 minutes,
+    ''' 2 seconds.
+    ''' </summary>
     Public Enum INTERVTYPE
         HOUR
         MIN
@@ -265,7 +265,6 @@ Public Class F_Main
     End Sub
 
     Private Sub SystemEvents_SessionEnding(ByVal sender As System.Object, ByVal e As Microsoft.Win32.SessionEndingEventArgs)
-        Dim myLogOffMsg As String = ""
         Select Case e.Reason
             Case Microsoft.Win32.SessionEndReasons.Logoff
                 ' Closing through btnClose on logoff or shutdown saves the remaining time before
@@ -870,15 +869,14 @@ Public Class F_Main
     Private Sub btnStartStop_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStartStop.MouseHover
         '終了
         Dim endS As Long
-        Dim _EndTime As Long
+        Dim secToEnd As Long
         Dim timerArray() As String
         Dim newToolTip As String
 
         Try
-            Dim buff As String = btnStartStop.Text
-            timerArray = buff.Split(CChar(":"))
+            timerArray = btnStartStop.Text.Split(CChar(":"))
 
-            _EndTime = 0
+            secToEnd = 0
             ' From 24 hours on, the tooltip splits the hours into days. For example, "50:10:05"
             ' gives 2日 + 2:10:05, ending 180605 s from now.
             If IsNumeric(timerArray(0)) AndAlso CType(timerArray(0), Long) >= 24 Then
@@ -887,26 +885,26 @@ Public Class F_Main
                     'リアルタイムカウント（スレッドがRun)
                     endS = CLng(CDbl(timerArray(2).Substring(vbCrLf.Length, 2)))
 
-                    _EndTime = CType(timerArray(0), Double) * 3600 + _
+                    secToEnd = CType(timerArray(0), Double) * 3600 + _
                                CType(timerArray(1), Double) * 60 + _
                                endS
-                    newToolTip = ttpStarStopShort & Now.AddSeconds(_EndTime).ToLongDateString & "_" & Now.AddSeconds(_EndTime).ToLongTimeString & " (" & Int(CLng(timerArray(0)) / 24) & "日 + " & (CLng(timerArray(0)) Mod 24) & ":" & timerArray(1) & ":" & endS & ")"
+                    newToolTip = ttpStarStopShort & Now.AddSeconds(secToEnd).ToLongDateString & "_" & Now.AddSeconds(secToEnd).ToLongTimeString & " (" & Int(CLng(timerArray(0)) / 24) & "日 + " & (CLng(timerArray(0)) Mod 24) & ":" & timerArray(1) & ":" & endS & ")"
                 Else
                     '静的(スレッドがStop)
 
-                    _EndTime = CType(timerArray(0), Double) * 3600 + _
+                    secToEnd = CType(timerArray(0), Double) * 3600 + _
                                CType(timerArray(1), Double) * 60 + _
                                CType(timerArray(2), Double)
 
-                    newToolTip = ttpStarStopShort & Now.AddSeconds(_EndTime).ToLongDateString & "_" & Now.AddSeconds(_EndTime).ToLongTimeString & " (" & Int(CLng(timerArray(0)) / 24) & "日 + " & (CLng(timerArray(0)) Mod 24) & ":" & timerArray(1) & ":" & timerArray(2) & ")"
+                    newToolTip = ttpStarStopShort & Now.AddSeconds(secToEnd).ToLongDateString & "_" & Now.AddSeconds(secToEnd).ToLongTimeString & " (" & Int(CLng(timerArray(0)) / 24) & "日 + " & (CLng(timerArray(0)) Mod 24) & ":" & timerArray(1) & ":" & timerArray(2) & ")"
                 End If
                 ttpTimer.SetToolTip(Me.btnStartStop, newToolTip)
                 Exit Sub
             ElseIf IsNumeric(timerArray(0)) Then
-                _EndTime = CType(timerArray(0), Double) * 3600 + _
+                secToEnd = CType(timerArray(0), Double) * 3600 + _
                            CType(timerArray(1), Double) * 60 + _
                            CType(timerArray(2), Double)
-                ttpTimer.SetToolTip(Me.btnStartStop, ttpStarStopShort & Now.AddSeconds(_EndTime).ToLongTimeString)
+                ttpTimer.SetToolTip(Me.btnStartStop, ttpStarStopShort & Now.AddSeconds(secToEnd).ToLongTimeString)
             Else
                 ttpTimer.SetToolTip(Me.btnStartStop, ttpStartStop)
             End If
@@ -1099,7 +1097,7 @@ Public Class F_Main
             ' Every 59th call checks for the manager window by its exact title. If none is found,
             ' this timer closes itself and returns False, which ends CountDown's loop.
             If Not auditcount = 0 AndAlso auditcount Mod 59 = 0 Then
-                hWnd = CInt(C_ProcMessage.FindWindow(Nothing, "マルチタイマ-II管理"))
+                hWnd = C_ProcMessage.FindWindow(Nothing, "マルチタイマ-II管理")
 
                 If hWnd = 0 Then
                     closeWindow = AddressOf AuditClose
@@ -1401,8 +1399,7 @@ Public Class F_Main
             ' null.
             myCopyInfo.cbData = buff.Length + 1
 
-            Dim ret As Integer = 0
-            ret = C_ProcMessage.SendMessage(hWnd, &H4A, 0, myCopyInfo)
+            C_ProcMessage.SendMessage(hWnd, &H4A, 0, myCopyInfo)
 
         Catch ex As Exception
             Throw ex
@@ -1518,7 +1515,7 @@ Public Class F_Main
     'OPEN後の処理
     Private Sub StartTimer()
         Dim sbSQL As StringBuilder
-        Dim isNormalMode As String
+        Dim strUnit As String
 
         Try
             'スレッドパラメータの調整
@@ -1541,13 +1538,13 @@ Public Class F_Main
             sbSQL.AppendLine(" IsUse='True'")
             sbSQL.AppendLine(", Name='" & txtName.Text.Trim.Replace("'", "''") & "'")
 
-            isNormalMode = CType(INTERVTYPE.SEC, Integer).ToString
+            strUnit = CType(INTERVTYPE.SEC, Integer).ToString
             If rdoH.Checked Then
-                isNormalMode = CType(INTERVTYPE.HOUR, Integer).ToString
+                strUnit = CType(INTERVTYPE.HOUR, Integer).ToString
             ElseIf rdoM.Checked Then
-                isNormalMode = CType(INTERVTYPE.MIN, Integer).ToString
+                strUnit = CType(INTERVTYPE.MIN, Integer).ToString
             End If
-            sbSQL.AppendLine(", Unit=" & isNormalMode)
+            sbSQL.AppendLine(", Unit=" & strUnit)
             sbSQL.AppendLine(", TimerValue=" & nudTimer.Value.ToString)
             sbSQL.AppendLine(", StartTime='" & _StartTime.ToString() & "'")
             sbSQL.AppendLine(", xlocation=" & Me.Location.X.ToString)

@@ -17,9 +17,8 @@ Module M_Common
     ''' <param name="year"></param>
     ''' <returns>False：設定可能な年数である True:最小年月を迎えている</returns>
     Function IsMinYear(ByVal year As Integer) As Boolean
-        Dim tmp As SqlDateTime = SqlDateTime.MinValue
         ' SqlDateTime.MinValue is year 1753, so 1763 and earlier return True.
-        If tmp.Value.Year + 10 >= year Then
+        If SqlDateTime.MinValue.Value.Year + 10 >= year Then
             Return True
         End If
 
@@ -32,9 +31,8 @@ Module M_Common
     ''' <param name="year"></param>
     ''' <returns>False：設定可能な年数である True:最大年月を迎えている</returns>
     Function IsMaxYear(ByVal year As Integer) As Boolean
-        Dim tmp As SqlDateTime = SqlDateTime.MaxValue
         ' MaxValue is year 9999, so 9989 and later return True.
-        If tmp.Value.Year - 10 <= year Then
+        If SqlDateTime.MaxValue.Value.Year - 10 <= year Then
             Return True
         End If
 
