@@ -1,4 +1,4 @@
-' Tests of the timer window's jobs (001_MultiTimerII, M2-M11) through F_Main and its dialogs, and of the rules
+' Tests of the timer window's jobs (001_MultiTimerII) through F_Main and its dialogs, and of the rules
 ' they rest on, on a temporary copy of the database; the manager's window is stood in by a form of its title.
 Imports System.Data.SqlTypes
 Imports System.IO
@@ -184,7 +184,7 @@ Public Class TimerJobsTests
                                                                   End Sub))
     End Function
 
-    ' M2, M7: 開始 counts down on the button and the bar each second; at zero 時間です with the .wav alarm played once
+    ' 開始 counts down on the button and the bar each second; at zero 時間です with the .wav alarm played once
     ' and the stop-sound button shown; pressing 時間です silences it and goes back to 開始.
     <Fact>
     Public Sub NormalCountdown_TimesOutWithAlarm()
@@ -215,7 +215,7 @@ Public Class TimerJobsTests
              End Sub)
     End Sub
 
-    ' M2: a timer found overdue at load shows 時間超過 without its alarm; a counting timer pressed stops (再起動).
+    ' a timer found overdue at load shows 時間超過 without its alarm; a counting timer pressed stops (再起動).
     <Fact>
     Public Sub NormalCountdown_OverdueIsSilentAndPressStops()
         AddRow(_id, "紅茶", 1, 1, Now.AddMinutes(-5), isUse:=True)
@@ -238,7 +238,7 @@ Public Class TimerJobsTests
              End Sub)
     End Sub
 
-    ' M3, M10: a keep-time timer counts from its budget; the pause button holds it (grey) and saves the remainder
+    ' a keep-time timer counts from its budget; the pause button holds it (grey) and saves the remainder
     ' under the paused sentinel (9999), resuming goes on (1753); closing saves the remainder, from which the next
     ' start resumes.
     <Fact>
@@ -276,7 +276,7 @@ Public Class TimerJobsTests
              End Sub)
     End Sub
 
-    ' M4: an empty name or another timer's name is refused on leaving the field; a good one is saved and becomes
+    ' an empty name or another timer's name is refused on leaving the field; a good one is saved and becomes
     ' the title. The value and unit are saved on leaving, the unit ceilings (65536 h, 3932159 min) applied, and
     ' keep-time mode turns the value into seconds.
     <Fact>
@@ -310,7 +310,7 @@ Public Class TimerJobsTests
              End Sub)
     End Sub
 
-    ' M5: the converter takes the timer's value and unit, turns days/hours/minutes/seconds into the timer value (↓)
+    ' the converter takes the timer's value and unit, turns days/hours/minutes/seconds into the timer value (↓)
     ' and back (↑), or a timeout day and clock time into seconds from now; 適用 hands value and unit to the timer.
     <Fact>
     Public Sub Converter_ConvertsBothWaysAndHandsBack()
@@ -365,7 +365,7 @@ Public Class TimerJobsTests
              End Sub)
     End Sub
 
-    ' M6: the alarm dialog lists the .wav files of Media (GetWindowsDirectory gives nothing here); a chosen sound is
+    ' the alarm dialog lists the .wav files of Media (GetWindowsDirectory gives nothing here); a chosen sound is
     ' test-played and stopped; a user file past 255 bytes of Shift_JIS is refused and a .txt taken; OK saves the
     ' Media row, inserted the first time and updated after.
     <Fact>
@@ -437,7 +437,7 @@ Public Class TimerJobsTests
                      {r("ID").ToString, r("mediapath").ToString, r("isautorepeat").ToString, r("issystemsound").ToString, r("isuse").ToString})
     End Sub
 
-    ' M6 under a window manager (jwm, as the README starts the suite): the alarm dialog, laid out larger by the font
+    ' Under a window manager (jwm, as the README starts the suite): the alarm dialog, laid out larger by the font
     ' scaling, shows every control inside it.
     <Fact>
     Public Sub AlarmDialog_FitsUnderAWindowManager()
@@ -487,7 +487,7 @@ Public Class TimerJobsTests
         End Using
     End Function
 
-    ' M7: at timeout a .txt alarm is read aloud; a repeated .wav goes on until the stop-sound button.
+    ' at timeout a .txt alarm is read aloud; a repeated .wav goes on until the stop-sound button.
     <Fact>
     Public Sub Alarm_TextSpokenAndRepeatStoppedByButton()
         Dim text As String = Path.Combine(_dir, "alarm.txt")
@@ -514,7 +514,7 @@ Public Class TimerJobsTests
              End Sub)
     End Sub
 
-    ' M8: the manager's commands arrive as WM_COPYDATA (C_ProcMessage) at the window found by its title.
+    ' the manager's commands arrive as WM_COPYDATA (C_ProcMessage) at the window found by its title.
     <Fact>
     Public Sub ManagerCommands_ActOnTheWindow()
         AddRow(_id, "紅茶", 1, 1, Now)
@@ -549,7 +549,7 @@ Public Class TimerJobsTests
              End Sub)
     End Sub
 
-    ' M9: without the manager's window the timer closes itself (about 6 s) and saves.
+    ' without the manager's window the timer closes itself (about 6 s) and saves.
     <Fact>
     Public Sub WithoutManager_ClosesItselfAndSaves()
         AddRow(_id, "紅茶", 2, 60, Now)
@@ -561,7 +561,7 @@ Public Class TimerJobsTests
              End Sub, withManager:=False)
     End Sub
 
-    ' M11: the new-timer button starts the timer program (MultiTimer-II.exe of the current folder); given no timer
+    ' the new-timer button starts the timer program (MultiTimer-II.exe of the current folder); given no timer
     ' ID, it closes again.
     <Fact>
     Public Sub NewTimerButton_StartsTheTimerProgram()
