@@ -278,11 +278,11 @@ Public Class DL_CopyProgress
 
                 Select Case pDLCopyTimer.ConvertType
                     Case DL_CopyTimer.CONVERTTYPEVALUE.HOUR
-                        mn.Unit = 0
+                        mn.Unit = F_Main.INTERVTYPE.HOUR
                     Case DL_CopyTimer.CONVERTTYPEVALUE.MIN
-                        mn.Unit = 1
+                        mn.Unit = F_Main.INTERVTYPE.MIN
                     Case DL_CopyTimer.CONVERTTYPEVALUE.SEC
-                        mn.Unit = 2
+                        mn.Unit = F_Main.INTERVTYPE.SEC
                 End Select
                 mn.TimerValue = pDLCopyTimer.TimerValue
 

@@ -241,7 +241,7 @@ Public Class DL_CopyTimer
             Me.TimerMode = DL_CopyTimer.TIMER_MODE.KEEPTIME
             Me.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
             If Me.rdoH.Checked Then
-                Me.TimerValue = CLng(Math.Min(Me.nudTimer.Value * 3600, 235929599))
+                Me.TimerValue = CLng(Math.Min(Me.nudTimer.Value * 3600, SEC_MAX))
             ElseIf Me.rdoM.Checked Then
                 Me.TimerValue = CLng(Me.nudTimer.Value * 60)
             Else
@@ -252,7 +252,7 @@ Public Class DL_CopyTimer
             Me.TimerMode = DL_CopyTimer.TIMER_MODE.KEEPTIMEWITHPAUSE
             Me.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
             If Me.rdoH.Checked Then
-                Me.TimerValue = CLng(Math.Min(Me.nudTimer.Value * 3600, 235929599))
+                Me.TimerValue = CLng(Math.Min(Me.nudTimer.Value * 3600, SEC_MAX))
             ElseIf Me.rdoM.Checked Then
                 Me.TimerValue = CLng(Me.nudTimer.Value * 60)
             Else
@@ -414,16 +414,16 @@ Public Class DL_CopyTimer
                     Me.rdoS.Checked = True
                     ' Clamps at the seconds ceiling instead of letting the value pass the
                     ' control's maximum.
-                    If Me.nudTimer.Value * 3600 >= 235929599 Then
-                        Me.nudTimer.Value = 235929599
+                    If Me.nudTimer.Value * 3600 >= SEC_MAX Then
+                        Me.nudTimer.Value = SEC_MAX
                     Else
                         Me.nudTimer.Value = Me.nudTimer.Value * 3600
                     End If
 
                 ElseIf Me.rdoM.Checked Then
                     Me.rdoS.Checked = True
-                    If Me.nudTimer.Value * 60 >= 235929599 Then
-                        Me.nudTimer.Value = 235929599
+                    If Me.nudTimer.Value * 60 >= SEC_MAX Then
+                        Me.nudTimer.Value = SEC_MAX
                     Else
                         Me.nudTimer.Value = Me.nudTimer.Value * 60
                     End If
@@ -455,15 +455,15 @@ Public Class DL_CopyTimer
         '入力値の上限を越えていないかのチェック
         If Me.rdoH.Checked Then
             Me.pConvertType = DL_CopyTimer.CONVERTTYPEVALUE.HOUR
-            If Me.nudTimer.Value > 65536 Then Me.nudTimer.Value = 65536
+            If Me.nudTimer.Value > HOUR_MAX Then Me.nudTimer.Value = HOUR_MAX
 
         ElseIf Me.rdoM.Checked Then
             Me.pConvertType = DL_CopyTimer.CONVERTTYPEVALUE.MIN
-            If Me.nudTimer.Value > 3932159 Then Me.nudTimer.Value = 3932159
+            If Me.nudTimer.Value > MIN_MAX Then Me.nudTimer.Value = MIN_MAX
 
         Else
             Me.pConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
-            If Me.nudTimer.Value > 235929599 Then Me.nudTimer.Value = 235929599
+            If Me.nudTimer.Value > SEC_MAX Then Me.nudTimer.Value = SEC_MAX
 
         End If
 

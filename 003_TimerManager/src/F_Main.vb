@@ -742,11 +742,11 @@ Public Class F_Main
                             _dlgCopyTimer.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
 
                             Select Case rows(0).Unit
-                                Case 0
+                                Case INTERVTYPE.HOUR
                                     _dlgCopyTimer.TimerValue = CLng(rows(0).TimerValue * 3600)
-                                Case 1
+                                Case INTERVTYPE.MIN
                                     _dlgCopyTimer.TimerValue = CLng(rows(0).TimerValue * 60)
-                                Case 2
+                                Case INTERVTYPE.SEC
                                     _dlgCopyTimer.TimerValue = CLng(rows(0).TimerValue)
                             End Select
 
@@ -756,11 +756,11 @@ Public Class F_Main
                             _dlgCopyTimer.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
 
                             Select Case rows(0).Unit
-                                Case 0
+                                Case INTERVTYPE.HOUR
                                     _dlgCopyTimer.TimerValue = CLng(rows(0).TimerValue * 3600)
-                                Case 1
+                                Case INTERVTYPE.MIN
                                     _dlgCopyTimer.TimerValue = CLng(rows(0).TimerValue * 60)
-                                Case 2
+                                Case INTERVTYPE.SEC
                                     _dlgCopyTimer.TimerValue = CLng(rows(0).TimerValue)
                             End Select
 
@@ -770,11 +770,11 @@ Public Class F_Main
                             _dlgCopyTimer.TimerValue = CLng(rows(0).TimerValue)
 
                             Select Case rows(0).Unit
-                                Case 0
+                                Case INTERVTYPE.HOUR
                                     _dlgCopyTimer.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.HOUR
-                                Case 1
+                                Case INTERVTYPE.MIN
                                     _dlgCopyTimer.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.MIN
-                                Case 2
+                                Case INTERVTYPE.SEC
                                     _dlgCopyTimer.ConvertType = DL_CopyTimer.CONVERTTYPEVALUE.SEC
                             End Select
 
@@ -1538,13 +1538,13 @@ Public Class F_Main
                     ' Other values show unchanged.
                     Case 4  '変な表示だったので、細かく直す
                         Select Case CInt(dgList.Rows(e.RowIndex).Cells(4).Value)
-                            Case 0      '0つまり、時間
+                            Case INTERVTYPE.HOUR      '0つまり、時間
                                 e.Value = "時間"
                                 e.FormattingApplied = True
-                            Case 1
+                            Case INTERVTYPE.MIN
                                 e.Value = "分"
                                 e.FormattingApplied = True
-                            Case 2
+                            Case INTERVTYPE.SEC
                                 e.Value = "秒"
                                 e.FormattingApplied = True
                         End Select
