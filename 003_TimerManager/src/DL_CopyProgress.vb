@@ -227,15 +227,12 @@ Public Class DL_CopyProgress
         Try
 
             'コピー開始位置
-            Dim _LTLX As Integer = _LastTimerLocationX
-            Dim _LTLY As Integer = _LastTimerLocationY
+            Dim startX As Integer = _LastTimerLocationX
+            Dim startY As Integer = _LastTimerLocationY
 
             Dim tmpCmdStr As String
 
-            Dim d As New DSS_Timer
             Dim runTimerNum As Integer = M_Common.GetActiveTimerProcessNum(_dataTable, True)
-
-            Dim bStart As Boolean = False
 
 
             Dim num As Integer = 0
@@ -313,10 +310,10 @@ Public Class DL_CopyProgress
 
                 'Xは少なくとも3つはウィンドウを表示できる幅があるかを確認する
                 If _LastTimerLocationX + 173 > w.Width - 173 Then
-                    _LastTimerLocationX = _LTLX             'せろてんXに初期値、改行をする
+                    _LastTimerLocationX = startX            'せろてんXに初期値、改行をする
                     'Yはウィンドウひとつ分バッファを)
                     If _LastTimerLocationY + 284 > w.Height - 142 Then
-                        _LastTimerLocationY = _LTLY         'せろてんYに初期観を表示
+                        _LastTimerLocationY = startY        'せろてんYに初期観を表示
                     Else
                         _LastTimerLocationY += 142
                     End If
@@ -457,7 +454,7 @@ Public Class DL_CopyProgress
         Else
             If e.Result IsNot Nothing Then
                 Me.DialogResult = DialogResult.Ignore
-                Select Case ((CInt(e.Result)))
+                Select Case CInt(e.Result)
                     Case RESULT.OK
                         Me.DialogResult = DialogResult.OK
                     Case RESULT.OVERREG

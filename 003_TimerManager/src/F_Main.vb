@@ -140,7 +140,6 @@ Public Class F_Main
                 cds = CType(m.GetLParam(cds.GetType), C_ProcMessage.COPYDATASTRUCT)
                 Dim strMsg As String = cds.lpData
                 Dim zParams As String() = strMsg.Split("_"c)
-                Dim strPname As String = ""
                 Select Case zParams(0)
                     Case "NAME", "START"
                         ' NAME and START only reload the table, so that the grid shows the change
@@ -185,7 +184,6 @@ Public Class F_Main
 
     Private Sub SystemEvents_SessionEnding(ByVal sender As Object, _
         ByVal e As Microsoft.Win32.SessionEndingEventArgs)
-        Dim msg As String = ""
 
         Select Case e.Reason
             ' Logoff and shutdown go through the exit button, so timer windows are closed and the
@@ -503,7 +501,7 @@ Public Class F_Main
             'BACKGROUNDWOKER処理
             '時間がかかる処理はここに記述する
 
-            Dim _prc As New RefreshTableDelegate(AddressOf RefreshTable)
+            Dim refreshProc As New RefreshTableDelegate(AddressOf RefreshTable)
 
             ' Runs on the worker thread. Every 3 seconds the table is reloaded through Invoke,
             ' which waits until RefreshTable has finished on the UI thread. No reload happens
@@ -512,7 +510,7 @@ Public Class F_Main
 
                 If _IsSuspendRefresh = False Then
                     'DataTableの約束上、他のスレッドからアクセスされるとき、UIスレッドの階層を通る必要がある（Windowコントロールでなくても）
-                    Me.Invoke(_prc)
+                    Me.Invoke(refreshProc)
                 End If
 
                 ' BackgroundWorker.CancelAsync が呼ばれた場合はループを中断する
@@ -623,10 +621,10 @@ Public Class F_Main
                             _dataAdapter.Update(_dataTable)
 
                             '念のため（残っていたとしても、念のためKillする）
-                            Dim botplist() As System.Diagnostics.Process = _
+                            Dim plist() As System.Diagnostics.Process = _
                                 System.Diagnostics.Process.GetProcessesByName(rows(0).Name)
 
-                            For Each p As System.Diagnostics.Process In botplist
+                            For Each p As System.Diagnostics.Process In plist
                                 p.Kill()
                             Next
 
@@ -644,8 +642,7 @@ Public Class F_Main
                                 & GarvaNex.Common.TcUtilClass.ValueConvert.Null2Int0( _
                                         rows(0).ylocation).ToString
 
-                            Dim prcs As System.Diagnostics.Process
-                            prcs = System.Diagnostics.Process.Start("MultiTimer-II.exe", strAppName)
+                            System.Diagnostics.Process.Start("MultiTimer-II.exe", strAppName)
 
                         Catch ex As Exception
                             ' If the normal start throws, the row is still marked running with the
@@ -667,8 +664,7 @@ Public Class F_Main
                                          & GarvaNex.Common.TcUtilClass.ValueConvert.Null2Int0( _
                                                 rows(0).ylocation).ToString
 
-                                    Dim prcs As System.Diagnostics.Process
-                                    prcs = System.Diagnostics.Process.Start("MultiTimer-II.exe", strAppName)
+                                    System.Diagnostics.Process.Start("MultiTimer-II.exe", strAppName)
 
                                 End If
                             End If
@@ -794,15 +790,15 @@ Public Class F_Main
                         Else
                             '以下、同名タイマーの容認チェック
 
-                            Dim jfind As String = "Name LIKE '" & _dlgCopyTimer.EscapeFilterValue(_dlgCopyTimer.TimerName) & "_%'"
-                            Dim monadds As DataRow() = Nothing
+                            Dim strFilter As String = "Name LIKE '" & _dlgCopyTimer.EscapeFilterValue(_dlgCopyTimer.TimerName) & "_%'"
+                            Dim sameNameRows As DataRow() = Nothing
                             Dim msg As String = ""
 
 
-                            monadds = _dataTable.Select(jfind)
+                            sameNameRows = _dataTable.Select(strFilter)
 
-                            If Not (monadds Is Nothing) Then
-                                If monadds.Count > 0 Then
+                            If Not (sameNameRows Is Nothing) Then
+                                If sameNameRows.Count > 0 Then
 
                                     msg = _dlgCopyTimer.TimerName & " は、重複する可能性があります" & Chr(13) & Chr(10) & "別名に変更してください" & Chr(13) & Chr(10) _
                                         & "タイマ設定画面を開きますか？"
@@ -914,7 +910,7 @@ Public Class F_Main
         Dim strAppName As String
         Dim usingTimerNum As Integer
         Dim prcs As System.Diagnostics.Process
-        Dim rCtx As Integer
+        Dim hWnd As Integer
 
         Try
             usingTimerNum = M_Common.GetActiveTimerProcessNum(_dataTable, rdoActive.Checked)
@@ -949,8 +945,8 @@ Public Class F_Main
                         Continue For        '全部起動、起動して無い物のみの条件で、起動済みの物は起動キャンセル
                     End If
                 Else
-                    rCtx = C_ProcMessage.FindWindow(vbNullString, C_StringConverter.Null2Space(dgrow.Cells(2).Value))
-                    If rCtx <> 0 Then       '起動済みの物の再度の起動キャンセル
+                    hWnd = C_ProcMessage.FindWindow(vbNullString, C_StringConverter.Null2Space(dgrow.Cells(2).Value))
+                    If hWnd <> 0 Then       '起動済みの物の再度の起動キャンセル
                         Continue For
                     End If
                 End If
@@ -1035,9 +1031,9 @@ Public Class F_Main
             ' found again from grid rows that have a process ID.
             If Not (list Is Nothing) Then
                 '取り出したやつ=処理対象で実行
-                For Each plist As C_ProcessInfo In list
+                For Each proc As C_ProcessInfo In list
                     lRet = 0
-                    lRet = C_ProcMessage.SendMessage(plist.id, WM_COPYDATA, 0, cds)
+                    lRet = C_ProcMessage.SendMessage(proc.id, WM_COPYDATA, 0, cds)
                 Next
             Else
                 For Each dgrow As DataGridViewRow In dgList.Rows
@@ -1233,11 +1229,11 @@ Public Class F_Main
             cds.cbData = buflen + 1
 
 
-            For Each i As C_ProcessInfo In _listProcess
+            For Each proc As C_ProcessInfo In _listProcess
                 Try
                     ' The handle found above is passed on, so SendCloseMessage does not search by
                     ' title again.
-                    SendCloseMessage(i.Name, cds, i.id)
+                    SendCloseMessage(proc.Name, cds, proc.id)
                 Catch ex As Exception
                     Continue For
                 End Try
@@ -1723,9 +1719,9 @@ Public Class F_Main
     ''' Sets IsUse on the row whose process ID matches; both values are put into the SQL text as
     ''' given.
     ''' </summary>
-    Private Sub TableUpdate(ByVal id As String, ByVal em As String)
+    Private Sub TableUpdate(ByVal id As String, ByVal isUse As String)
         Try
-            _dbc.UpdateData("UPDATE Main SET IsUse=" & em & " WHERE processid=" & id, TcDbClassLite.FILETYPE.SQLCE)
+            _dbc.UpdateData("UPDATE Main SET IsUse=" & isUse & " WHERE processid=" & id, TcDbClassLite.FILETYPE.SQLCE)
         Catch ex As Exception
 
         End Try
@@ -1748,8 +1744,7 @@ Public Class F_Main
 
             Dim res() As DataRow = _dataTable.Select("IsUse='True'")
 
-            Me.lblActNum.Text = GarvaNex.Common.TcUtilClass.ValueConvert.Null2Int0( _
-                                    res.Count).ToString
+            Me.lblActNum.Text = res.Count.ToString
 
             Call ReSetAppointRow()
 
@@ -1955,8 +1950,7 @@ Public Class F_Main
             If cbxIsUseStartup.Checked Then
 
                 Dim wshobj As New IWshRuntimeLibrary.WshShell
-                Dim tmp As Object = wshobj.CreateShortcut(lnkFilePath)
-                Dim wsh As IWshRuntimeLibrary.IWshShortcut = CType(tmp, IWshRuntimeLibrary.IWshShortcut)
+                Dim wsh As IWshRuntimeLibrary.IWshShortcut = CType(wshobj.CreateShortcut(lnkFilePath), IWshRuntimeLibrary.IWshShortcut)
 
                 wsh.TargetPath = appPath
                 wsh.Arguments = "/STUP"
@@ -2019,14 +2013,14 @@ Public Class F_Main
 
     Private Sub GetActiveTimerList(ByRef list As ArrayList)
         Try
-            Dim rCtx As Integer
+            Dim hWnd As Integer
             Dim proc As C_ProcessInfo
 
             For Each row As DSS_Timer.MainRow In _dataTable.Rows
-                rCtx = C_ProcMessage.FindWindow(vbNullString, C_StringConverter.Null2Space(row.Name))
-                If rCtx <> 0 Then
+                hWnd = C_ProcMessage.FindWindow(vbNullString, C_StringConverter.Null2Space(row.Name))
+                If hWnd <> 0 Then
                     proc = New C_ProcessInfo
-                    proc.id = rCtx
+                    proc.id = hWnd
                     proc.Name = row.Name
                     list.Add(proc)
                 End If
@@ -2172,7 +2166,7 @@ Public Class F_Main
 
 #End Region
 
-    Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgList.DataError
+    Private Sub dgList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgList.DataError
         ' Handling this event suppresses the grid's default error dialog for values it cannot
         ' show.
         e.Cancel = True
