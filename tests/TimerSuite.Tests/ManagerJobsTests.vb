@@ -1,4 +1,4 @@
-' Tests of the manager's jobs (003_TimerManager, T2-T19) through F_Main and its dialogs, then the rules
+' Tests of the manager's jobs (003_TimerManager) through F_Main and its dialogs, then the rules
 ' they rest on (ID gap search, 250 and 999 caps, arrangement steps, appoint list, restore's version
 ' check), each in a copy of the run folder with an emptied database. Windows of this process stand in
 ' for timers, recording what the manager sends; a few tests start real timer processes, ended after.
@@ -416,7 +416,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T2_List_StateColoursUnitAndKeepTimeTexts_Counts()
+    Public Sub List_StateColoursUnitAndKeepTimeTexts_Counts()
         AddTimer(0, "時間単位", unit:=0)
         AddTimer(1, "分単位", unit:=1)
         AddTimer(2, "持ち時間", unit:=2, start:=SqlDateTime.MinValue.Value.AddSeconds(90))
@@ -440,7 +440,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T3_Add_CountConvertedValueKeepTimeNamingAlarm_DuplicateRefused()
+    Public Sub Add_CountConvertedValueKeepTimeNamingAlarm_DuplicateRefused()
         _ui = New Session()
         Dim seen As New List(Of String)
         Dim round As Integer = 0
@@ -498,7 +498,7 @@ Public Class ManagerJobsTests
 
     ' 持ち時間 chosen after 65536 時間 was entered (the box not left again): saved at the seconds ceiling.
     <Fact>
-    Public Sub T3_KeepTimeFromHourCap_SavedAtSecondsCeiling()
+    Public Sub KeepTimeFromHourCap_SavedAtSecondsCeiling()
         _ui = New Session()
         _ui.OnDialog = Sub(f)
                            If TypeOf f Is Mgr.DL_CopyTimer Then
@@ -589,7 +589,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T4_CopyFromRow_WithAndWithoutAlarm()
+    Public Sub CopyFromRow_WithAndWithoutAlarm()
         AddTimer(0, "元", unit:=0)
         AddMedia(0, "元.wav")
         _ui = New Session()
@@ -616,7 +616,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T5_StartFromRow_RunningOneBroughtUp()
+    Public Sub StartFromRow_RunningOneBroughtUp()
         AddTimer(0, "表示中", pid:=OwnPid)
         AddTimer(1, "実起動", unit:=2)
         _fakes = New FakeTimers("表示中")
@@ -646,7 +646,7 @@ Public Class ManagerJobsTests
     End Function
 
     <Fact>
-    Public Sub T6_DeleteFromRow_WindowClosedRowsGone()
+    Public Sub DeleteFromRow_WindowClosedRowsGone()
         StartWithFakes("消す", "残す")
         AddMedia(0, "a.wav")
         AddMedia(1, "b.wav")
@@ -662,7 +662,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T7_StartAll_CheckedRowsOnly_ChecksKeptClearedAndSortReset()
+    Public Sub StartAll_CheckedRowsOnly_ChecksKeptClearedAndSortReset()
         StartWithFakes("Ａ稼働")
         AddTimer(1, "Ｂ")
         AddTimer(2, "Ｃ")
@@ -701,7 +701,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T8_StartStopAll_AllOrNotCounting()
+    Public Sub StartStopAll_AllOrNotCounting()
         StartWithFakes("甲", "乙")
         _ui.Ui(Sub(f)
                    Ctl(Of RadioButton)(f, "rdoAllStSp").Checked = True
@@ -714,7 +714,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T9_MinimiseAll_AndWithTheManagerWhenSynced()
+    Public Sub MinimiseAll_AndWithTheManagerWhenSynced()
         AddTimer(0, "甲", pid:=OwnPid)
         AddTimer(1, "乙")                                      'ウィンドウはあるがプロセスID未記録
         _fakes = New FakeTimers("甲", "乙")
@@ -739,7 +739,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T10_CloseAll_OrOnlyNotRunning()
+    Public Sub CloseAll_OrOnlyNotRunning()
         StartWithFakes("稼働", "停止")
         SetRunning("稼働")
         _ui.Ui(Sub(f)
@@ -757,7 +757,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T11_ShowAll()
+    Public Sub ShowAll()
         StartWithFakes("甲", "乙")
         _ui.Ui(Sub(f) Click(f, "btnAllOpen"))
         Assert.Equal("OPEN", _fakes.Got("甲", 1))
@@ -765,7 +765,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T12_AllToFrontThenBack()
+    Public Sub AllToFrontThenBack()
         StartWithFakes("甲", "乙")
         Dim caption As String = _ui.Ui(Function(f)
                                            Click(f, "btnVView")
@@ -779,7 +779,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T13_Arrange_StepsPerSide_PlacesSaved()
+    Public Sub Arrange_StepsPerSide_PlacesSaved()
         Dim names As String() = (From i In Enumerable.Range(1, 8) Select "整列" & i).ToArray()
         StartWithFakes(names)
         Dim a As Rectangle = Screen.PrimaryScreen.WorkingArea
@@ -804,7 +804,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T14_DeleteAll_OrOnlyNotRunning()
+    Public Sub DeleteAll_OrOnlyNotRunning()
         StartWithFakes("稼働", "停止")
         AddTimer(2, "未起動")
         For i As Integer = 0 To 2
@@ -830,7 +830,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T15_DBManager_BackupRestoreImportSettingsPathExplorerPermission()
+    Public Sub DBManager_BackupRestoreImportSettingsPathExplorerPermission()
         AddTimer(0, "保存済み")
         Dim backup As String = Path.Combine(_dir, "backup")
         Directory.CreateDirectory(backup)
@@ -916,7 +916,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T16_AutoBackupOnExit()
+    Public Sub AutoBackupOnExit()
         Dim folder As String = Path.Combine(_dir, "auto")
         Directory.CreateDirectory(folder)
         Settings("IsAutoBackUp") = True
@@ -929,7 +929,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T17_StartupShortcut_WrittenAndRemoved()
+    Public Sub StartupShortcut_WrittenAndRemoved()
         _ui = New Session()
         ' Mono's Startup folder is "", so the shortcut lands in the current directory.
         Dim lnk As String = Path.Combine(_dir, "マルチタイマII管理画面の起動.lnk")
@@ -944,7 +944,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T18_Help_SectionButtonsFontSizesWindowSize()
+    Public Sub Help_SectionButtonsFontSizesWindowSize()
         _ui = New Session()
         Settings("IsShowReadme") = True
         Dim dlg As Form = Nothing
@@ -977,7 +977,7 @@ Public Class ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub T19_Exit_ClosesEveryTimerWindow()
+    Public Sub Exit_ClosesEveryTimerWindow()
         StartWithFakes("甲", "乙")
         _ui.Exit()
         Assert.Equal("CLOSE", _fakes.Got("甲", 1))
