@@ -1,4 +1,4 @@
-' Tests of the timer window's jobs (001_MultiTimerII) through F_Main and its dialogs, and of the rules
+' Tests of the timer window's jobs (MultiTimerII) through F_Main and its dialogs, and of the rules
 ' they rest on, on a temporary copy of the database; the manager's window is stood in by a form of its title.
 Imports System.Data.SqlTypes
 Imports System.IO

@@ -1,4 +1,4 @@
-' Tests of the timer window (001_MultiTimerII): F_Main loading its row and the MediaTableAdapter
+' Tests of the timer window (MultiTimerII): F_Main loading its row and the MediaTableAdapter
 ' round trip, and the alarm dialog DL_Media held by ID and saved under new IDs (SaveAlarmData), on a
 ' temporary copy of the database the build made.
 Imports System.Data.SqlTypes
