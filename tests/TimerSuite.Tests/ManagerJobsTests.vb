@@ -1,4 +1,4 @@
-' Tests of the manager's jobs (003_TimerManager) through F_Main and its dialogs, then the rules
+' Tests of the manager's jobs (TimerManager) through F_Main and its dialogs, then the rules
 ' they rest on (ID gap search, 250 and 999 caps, arrangement steps, appoint list, restore's version
 ' check), each in a copy of the run folder with an emptied database. Windows of this process stand in
 ' for timers, recording what the manager sends; a few tests start real timer processes, ended after.

@@ -1,4 +1,4 @@
-' Tests of the manager (003_TimerManager): its start (the readme: Cancel ends it, OK goes on, "show next
+' Tests of the manager (TimerManager): its start (the readme: Cancel ends it, OK goes on, "show next
 ' time" remembered; OK lists Main with its counts)
 ' and the MainTableAdapter round trip, in a temporary run folder with a copy of the database the build made.
 Imports System.Data.SqlTypes
